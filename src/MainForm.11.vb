@@ -1,0 +1,144 @@
+Partial Public Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Private Sub RunSpiTestSequence(sender As System.Object, e As System.EventArgs) Handles Button72.Click
+        ' One buffer serves every read and is never cleared, so any byte a read leaves untouched
+        ' still shows the previous reply. It must hold at least ten bytes because indices 5 to 9
+        ' are logged.
+        Dim recivedData As Byte() = New Byte(9) {}
+
+        PrintConsole("RENESAS SET")
+        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HB, &H16, &H0, &HFF, &H0}, 0, 0)
+
+        ' Each read fetches the reply to the write just before it, so a write and its read must
+        ' stay adjacent and in this order. Request 178 is &HB2, one above the write request &HB1.
+        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        ' Only reply bytes 5 to 9 are logged. Hex does not pad, so &H05 prints as "5".
+        PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
+        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HD, &H90, &H0, &H0, &H0}, 0, 0)
+
+        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
+        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&H9, &H3, &H0, &H0, &H0}, 0, 0)
+
+        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
+        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HB, &H17, &H0, &HFF, &H0}, 0, 0)
+
+        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
+        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HD, &H0, &H0, &H0, &H0}, 0, 0)
+
+        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
+        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&H9, &H3, &H0, &H0, &H0}, 0, 0)
+
+        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
+        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HB, &H18, &H0, &HFF, &H0}, 0, 0)
+
+        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
+        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HD, &H0, &H0, &H0, &H0}, 0, 0)
+
+        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
+        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&H9, &H3, &H0, &H0, &H0}, 0, 0)
+
+        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
+        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HB, &H19, &H0, &HFF, &H0}, 0, 0)
+
+        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
+        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HD, &H0, &H0, &H0, &H0}, 0, 0)
+
+        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
+        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&H9, &H3, &H0, &H0, &H0}, 0, 0)
+
+        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
+        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HB, &H1E, &H0, &HFF, &H0}, 0, 0)
+
+        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
+        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HB, &H17, &H0, &HFF, &H0}, 0, 0)
+
+        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
+        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HD, &H8C, &H0, &H0, &H0}, 0, 0)
+
+        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
+        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&H9, &H3, &H0, &H3, &H0}, 0, 0)
+
+        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
+
+    End Sub
+
+    Private Sub SendRawCommand(sender As System.Object, e As System.EventArgs) Handles Button73.Click
+        AppSession.DeviceSession.SPI.USB_Setup_Write_CMD(&HFF, 0, 0)
+
+    End Sub
+    Private Sub InitializeDevice()
+        ' The reply is four bytes, indices 0 to 3, and all four are logged.
+        Dim recivedData As Byte() = New Byte(3) {}
+        ' The status registers are read before request &HB5 is sent.
+        ReadSpiStatusRegisters()
+        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB5, New Byte() {0, 0, 0, 0}, 0, 0)
+
+        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        ' Only a first reply byte of &H1F counts as success; any other value leaves every button
+        ' unchanged.
+        If recivedData(0) = &H1F Then
+            ' Hex does not pad and the ID bytes have no separator, so bytes 1F, 0, 5 print as
+            ' "1F05", the same text as 1F, 5, 0 would not give but 1F, 0, 5 and 1F, 5 with a short
+            ' third byte can collide.
+            PrintConsole("ESPI ENABLE. " & "ID=" & Hex(recivedData(0)) & Hex(recivedData(1)) & Hex(recivedData(2)) & " device code: " & Hex(recivedData(3)))
+            PrintConsole("")
+
+            ' Buttons 8, 9 and 11 are enabled and 10 and 12 disabled before the remaining setup
+            ' steps run.
+            Button8.Enabled = True
+
+            Button9.Enabled = True
+            Button10.Enabled = False
+            Button11.Enabled = True
+            Button12.Enabled = False
+
+            ReadJedecId()
+            ReadJedecId()
+            ReadJedecId()
+
+            RunPollingLoop()
+
+            ' DoEvents lets the console repaint between steps. The buttons above are already
+            ' enabled, so their clicks can also run here, partway through the sequence.
+            Application.DoEvents()
+
+            SendUsbDescriptors()
+            Application.DoEvents()
+
+            Write_BOOT()
+
+            Application.DoEvents()
+            Application.DoEvents()
+
+            WriteConfigBlock()
+            Application.DoEvents()
+
+            PrintConsole("STATUS " & Hex(ReadStatusByte2()))
+        Else
+            PrintConsole("ESPI ENABLE. " & "ID=" & Hex(recivedData(0)) & Hex(recivedData(1)) & Hex(recivedData(2)) & " device code: " & Hex(recivedData(3)))
+            PrintConsole("ESPI enable bad code")
+        End If
+
+    End Sub
+    Private Sub ShowNuvotonDialog(sender As System.Object, e As System.EventArgs)
+        ' The dialog is modal and owned by this form, so the call returns only after it closes.
+        nuvoton.ShowDialog(Me)
+    End Sub
+
+End Class

@@ -1,0 +1,50 @@
+Imports System.io
+
+
+Partial Public Class nuvoton
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Two register-write passes, each preceded by a status poll; the writes are sent in this fixed
+    ''' order.
+    ''' </summary>
+    Private Sub RunSpiSequence()
+        Dim gg As Byte()
+        Dim dg As Byte()
+        ' ReDim gg(3) gives four elements, indices 0 to 3, one for each byte printed after the
+        ' read.
+        ReDim gg(3)
+        ReDim dg(9)
+
+        PollSpiStatus()
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(181, {0, 0, 0, 0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, gg, 0, 0)
+        ' Hex drops leading zeros, so a byte of &H05 prints as "5".
+        PrintConsole(Hex(gg(0)) & " " & Hex(gg(1)) & " " & Hex(gg(2)) & " " & Hex(gg(3)))
+
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(179, {&HFF}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(181, {&H55, &H55, &H55, &H55}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(179, {&H9}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(179, {&HD}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(179, {&H9}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(179, {&H15}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(179, {&H9}, 0, 0)
+
+        ' This pass also clears 181 before writing &HFF to 179, and it ends with &HFF instead of
+        ' &H15 then &H9.
+        PollSpiStatus()
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(181, {&H0, &H0, &H0, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(179, {&HFF}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(181, {&H55, &H55, &H55, &H55}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(179, {&H9}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(179, {&HD}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(179, {&H9}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(179, {&HFF}, 0, 0)
+    End Sub
+
+    Private Sub OnStartRequested(e As Object, o As EventArgs) Handles Button38.Click
+        RunSpiSequence()
+    End Sub
+
+    Public Delegate Sub cbPrintConsole(msg As String)
+End Class

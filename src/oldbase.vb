@@ -1,0 +1,59 @@
+Imports System.IO
+
+Public Class oldbase
+
+    Public FileBytes() As Byte
+    ''' <summary>
+    ''' 121 bytes; each record refills only the first 100, and all 121 are written, so the last 21
+    ''' stay zero.
+    ''' </summary>
+    Public newbase(120) As Byte
+
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If Not (System.IO.Directory.Exists(Application.StartupPath & "\bank\")) Then
+            System.IO.Directory.CreateDirectory(Application.StartupPath & "\bank\")
+        End If
+
+        Dim filebin As String = ""
+        OpenFileDialog1.Filter = "(*.bin)|*.bin"
+        OpenFileDialog1.FileName = "*.bin"
+        If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
+
+            filebin = OpenFileDialog1.FileName
+            Core.AppGlobals.GetFileApi().readfilebin(filebin, FileBytes)
+
+        End If
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Dim i As Integer
+        Dim filename As String = ""
+        Dim bank As Integer = 0
+        ' Integer division drops a trailing partial record: 250 bytes gives 2 records, and the
+        ' last 48 bytes are ignored.
+        bank = FileBytes.Length \ 101
+
+        For index2 As Integer = 0 To bank - 1
+            i = index2 * 101
+            For index As Integer = 0 To 99
+                ' The first byte of each record is skipped; record 2 copies FileBytes(203) to
+                ' FileBytes(302).
+                newbase(index) = FileBytes(index + 1 + i)
+            Next
+            ' Random names mean each save adds new files rather than overwriting earlier ones.
+            filename = Application.StartupPath & "\bank\" & Timing.HexFileTools.GenerateRandomLetters(15) & ".dat"
+
+            Dim stream As FileStream = New FileStream(filename, FileMode.Create)
+            Dim writer As BinaryWriter = New BinaryWriter(stream)
+
+            writer.Write(newbase)
+            writer.Close()
+            stream.Close()
+        Next
+
+        MsgBox("Файл cyc.dat успешно сохранен в " & Application.StartupPath & "\bank\")
+
+
+    End Sub
+
+End Class
