@@ -38,6 +38,29 @@ Namespace Global.LibUsbDotNet.StandIn
             ImagePath = path
             Memory = If(IO.File.Exists(path), IO.File.ReadAllBytes(path), New Byte() {})
             handlers.Add(AddressOf ConnectRequest)
+            AddSpiFlash()
+            AddKb9012()
+            AddRtd2120()
+            AddMec1609()
+            AddIte()
+            AddOpStream()
+            AddKeyTable()
+        End Sub
+
+        ' Each chip family's part adds its request handler to handlers.
+        Partial Private Sub AddSpiFlash()
+        End Sub
+        Partial Private Sub AddKb9012()
+        End Sub
+        Partial Private Sub AddRtd2120()
+        End Sub
+        Partial Private Sub AddMec1609()
+        End Sub
+        Partial Private Sub AddIte()
+        End Sub
+        Partial Private Sub AddOpStream()
+        End Sub
+        Partial Private Sub AddKeyTable()
         End Sub
 
         ''' <summary>The attached programmer, or Nothing when GARRILIN_CHIP is unset.</summary>
