@@ -8,78 +8,78 @@ Partial Public Class MainForm
         Dim recivedData As Byte() = New Byte(9) {}
 
         PrintConsole("RENESAS SET")
-        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HB, &H16, &H0, &HFF, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, New Byte() {&HB, &H16, &H0, &HFF, &H0}, 0, 0)
 
         ' Each read fetches the reply to the write just before it, so a write and its read must
         ' stay adjacent and in this order. Request 178 is &HB2, one above the write request &HB1.
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, recivedData, 0, 0)
         ' Only reply bytes 5 to 9 are logged. Hex does not pad, so &H05 prints as "5".
         PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
-        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HD, &H90, &H0, &H0, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, New Byte() {&HD, &H90, &H0, &H0, &H0}, 0, 0)
 
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, recivedData, 0, 0)
         PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
-        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&H9, &H3, &H0, &H0, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, New Byte() {&H9, &H3, &H0, &H0, &H0}, 0, 0)
 
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, recivedData, 0, 0)
         PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
-        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HB, &H17, &H0, &HFF, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, New Byte() {&HB, &H17, &H0, &HFF, &H0}, 0, 0)
 
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, recivedData, 0, 0)
         PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
-        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HD, &H0, &H0, &H0, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, New Byte() {&HD, &H0, &H0, &H0, &H0}, 0, 0)
 
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, recivedData, 0, 0)
         PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
-        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&H9, &H3, &H0, &H0, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, New Byte() {&H9, &H3, &H0, &H0, &H0}, 0, 0)
 
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, recivedData, 0, 0)
         PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
-        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HB, &H18, &H0, &HFF, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, New Byte() {&HB, &H18, &H0, &HFF, &H0}, 0, 0)
 
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, recivedData, 0, 0)
         PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
-        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HD, &H0, &H0, &H0, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, New Byte() {&HD, &H0, &H0, &H0, &H0}, 0, 0)
 
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, recivedData, 0, 0)
         PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
-        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&H9, &H3, &H0, &H0, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, New Byte() {&H9, &H3, &H0, &H0, &H0}, 0, 0)
 
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, recivedData, 0, 0)
         PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
-        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HB, &H19, &H0, &HFF, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, New Byte() {&HB, &H19, &H0, &HFF, &H0}, 0, 0)
 
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, recivedData, 0, 0)
         PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
-        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HD, &H0, &H0, &H0, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, New Byte() {&HD, &H0, &H0, &H0, &H0}, 0, 0)
 
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, recivedData, 0, 0)
         PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
-        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&H9, &H3, &H0, &H0, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, New Byte() {&H9, &H3, &H0, &H0, &H0}, 0, 0)
 
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, recivedData, 0, 0)
         PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
-        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HB, &H1E, &H0, &HFF, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, New Byte() {&HB, &H1E, &H0, &HFF, &H0}, 0, 0)
 
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, recivedData, 0, 0)
         PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
-        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HB, &H17, &H0, &HFF, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, New Byte() {&HB, &H17, &H0, &HFF, &H0}, 0, 0)
 
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, recivedData, 0, 0)
         PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
-        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&HD, &H8C, &H0, &H0, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, New Byte() {&HD, &H8C, &H0, &H0, &H0}, 0, 0)
 
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, recivedData, 0, 0)
         PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
-        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB1, New Byte() {&H9, &H3, &H0, &H3, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, New Byte() {&H9, &H3, &H0, &H3, &H0}, 0, 0)
 
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, recivedData, 0, 0)
         PrintConsole(Hex(recivedData(5)) & ":" & Hex(recivedData(6)) & ":" & Hex(recivedData(7)) & ":" & Hex(recivedData(8)) & ":" & Hex(recivedData(9)) & ":")
 
     End Sub
 
     Private Sub SendRawCommand(sender As System.Object, e As System.EventArgs) Handles Button73.Click
-        AppSession.DeviceSession.SPI.USB_Setup_Write_CMD(&HFF, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write_CMD(&HFF, 0, 0)
 
     End Sub
     Private Sub InitializeDevice()
@@ -87,9 +87,9 @@ Partial Public Class MainForm
         Dim recivedData As Byte() = New Byte(3) {}
         ' The status registers are read before request &HB5 is sent.
         ReadSpiStatusRegisters()
-        AppSession.DeviceSession.SPI.USB_Setup_Write(&HB5, New Byte() {0, 0, 0, 0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB5, New Byte() {0, 0, 0, 0}, 0, 0)
 
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, recivedData, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, recivedData, 0, 0)
         ' Only a first reply byte of &H1F counts as success; any other value leaves every button
         ' unchanged.
         If recivedData(0) = &H1F Then

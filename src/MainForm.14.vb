@@ -69,8 +69,8 @@ Partial Public Class MainForm
                 Application.DoEvents()
             Next
 
-            AppSession.DeviceSession.SPI.USB_Setup_Write(177, ep_out_byte_array, 0, 0) 'nastavim adresu
-            AppSession.DeviceSession.SPI.USB_Setup_Read(178, ep_in_byte_array, 0, 0) 'citam globalne data
+            Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, ep_out_byte_array, 0, 0) 'nastavim adresu
+            Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, ep_in_byte_array, 0, 0) 'citam globalne data
 
             ' Each reply holds one word per record, 15 bytes apart from offset 11. reg ends at
             ' 221, so the last byte read is 224.
@@ -86,8 +86,8 @@ Partial Public Class MainForm
 
         ' After the loops, start = 100 and start_1 = 5, which is address 1380, the one after the
         ' last word read.
-        AppSession.DeviceSession.SPI.USB_Setup_Write(177, New Byte() {&H0, &HB, start, start_1, &H1, &H0, &H2, &H9, &H9, &H0, &H0, &H0, &H1, &HC, &H9, &H0, &H0, &H0}, 0, 0) 'nastavim adresu
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, ep_in_byte_array, 0, 0) 'citam globalne data
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, New Byte() {&H0, &HB, start, start_1, &H1, &H0, &H2, &H9, &H9, &H0, &H0, &H0, &H1, &HC, &H9, &H0, &H0, &H0}, 0, 0) 'nastavim adresu
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, ep_in_byte_array, 0, 0) 'citam globalne data
 
     End Sub
     ' zapise zakladne veci
@@ -106,8 +106,8 @@ Partial Public Class MainForm
 
 
     Private Sub SendDeviceConfig()
-        AppSession.DeviceSession.SPI.USB_Setup_Write(149, {&H0, &H0, &H0, &H0, &H20, &H68, &H0, &H0, &H0, &H0, &H1, &HE0, &H0, &HE, &H0, &H0}, 0, 0)
-        AppSession.DeviceSession.SPI.USB_Setup_Write_CMD(&HB0, &HD, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(149, {&H0, &H0, &H0, &H0, &H20, &H68, &H0, &H0, &H0, &H0, &H1, &HE0, &H0, &HE, &H0, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write_CMD(&HB0, &HD, 0)
 
 
     End Sub
@@ -179,7 +179,7 @@ Partial Public Class MainForm
 
             ' write_data1 is sent before its bytes are advanced. The first pass uses the literal
             ' values, and each change below takes effect on the next pass.
-            AppSession.DeviceSession.SPI.USB_Setup_Write(177, write_data1, 0, 0) 'nastavim adresu globalne casti pre loop
+            Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, write_data1, 0, 0) 'nastavim adresu globalne casti pre loop
             ' The check must come before adding &H10, because &HF0 + &H10 would overflow a Byte.
             ' MB_page goes up once every 16 passes.
             If (MB_page_byte = &HF0) Then
@@ -199,9 +199,9 @@ Partial Public Class MainForm
             ' 49 check does not fire.
             For jj = 0 To LOOP_CNT
 
-                AppSession.DeviceSession.SPI.USB_Setup_Write(177, write_data0, 0, 0) 'nastavim adresu globalne casti pre loop
+                Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, write_data0, 0, 0) 'nastavim adresu globalne casti pre loop
 
-                AppSession.DeviceSession.SPI.USB_Setup_Read(178, ep_output, 0, 0) 'citam globalne data
+                Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, ep_output, 0, 0) 'citam globalne data
                 Application.DoEvents()
 
                 If (ep_output(56) = &H94) Then
@@ -265,8 +265,8 @@ Partial Public Class MainForm
             &H0, &HB, &H0, &HF0, &HFF, &H0, &H0, &HD, &H40, &H1, &H0, &H1, &H2, &H9, &H3, &H0, &H0, &H0, _
             &H0, &HB, &H3, &HF0, &HFF, &H0, &H0, &HD, &H40, &H1, &H0, &H1, &H2, &H9, &H3, &H0, &H0, &H0}
 
-        AppSession.DeviceSession.SPI.USB_Setup_Write(177, write_boot_end, 0, 0) 'nastavim adresu globalne casti pre loop
-        AppSession.DeviceSession.SPI.USB_Setup_Write(177, write_boot_end_1, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, write_boot_end, 0, 0) 'nastavim adresu globalne casti pre loop
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, write_boot_end_1, 0, 0)
 
 End Sub
 

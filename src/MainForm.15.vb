@@ -277,7 +277,7 @@ Partial Public Class MainForm
         WriteBuffer(263) = &H0
         ' Single write of the whole sequence. No reply is checked here, so a failed transfer is
         ' not reported by this method.
-        AppSession.DeviceSession.SpiTransfer.USB_Setup_Write(&HB1, WriteBuffer, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, WriteBuffer, 0, 0)
     End Sub
 
     ''' <summary>
@@ -725,9 +725,9 @@ Partial Public Class MainForm
         ' The order matters. The first sequence goes out, then the reply is read with request
         ' &HB2, then the second sequence follows. The returned byte therefore reflects the state
         ' before WriteBuffer2 was sent.
-        AppSession.DeviceSession.SpiTransfer.USB_Setup_Write(&HB1, WriteBuffer, 0, 0)
-        AppSession.DeviceSession.SpiTransfer.USB_Setup_Read(&HB2, ReadBuffer, 0, 0)
-        AppSession.DeviceSession.SpiTransfer.USB_Setup_Write(&HB1, WriteBuffer2, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, WriteBuffer, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, ReadBuffer, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, WriteBuffer2, 0, 0)
         ' Only this one byte of the 150-byte reply is used. The rest is discarded.
         Return ReadBuffer(131)
     End Function
@@ -927,7 +927,7 @@ Partial Public Class MainForm
         ' The same argument 1 goes with every one of the 512 reads. Each 256-byte reply overwrites
         ' the previous one in ReadBuffer.
         For i As Integer = 0 To 511
-            AppSession.DeviceSession.SpiTransfer.USB_Setup_Read(&HB6, ReadBuffer, 1, 0)
+            Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB6, ReadBuffer, 1, 0)
             ToolStripProgressBar1.Value = i
             Dim PrecentageStatus As Byte
             ' The "/" operator divides as Double, and storing the result in a Byte rounds to the
@@ -967,7 +967,7 @@ Partial Public Class MainForm
             ckej = 256 * ii
             ' The block index ii is passed as the second argument, so each pass requests a
             ' different block.
-            AppSession.DeviceSession.SpiTransfer.USB_Setup_Read(&HB6, ReadBuffer, ii, 0)
+            Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB6, ReadBuffer, ii, 0)
             ' Each pass copies exactly 256 bytes. The result array must have room for 256 bytes at
             ' offset ckej, or Array.Copy throws.
             Array.Copy(ReadBuffer, 0, ReadBuffer2, ckej, 256)
@@ -1002,7 +1002,7 @@ Partial Public Class MainForm
             Application.DoEvents()
             ' Offset in dataopen where this block starts. It is 256 times the block index.
             ckej = 256 * ii
-            AppSession.DeviceSession.SpiTransfer.USB_Setup_Read(&HB6, ReadBuffer, ii, 0)
+            Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB6, ReadBuffer, ii, 0)
             ToolStripProgressBar1.Value = ii
             PrecentageStatus = (ii / 512) * 100
             Me.ToolStripStatusLabel1.Text = PrecentageStatus & "%"

@@ -513,8 +513,8 @@ Partial Public Class MainForm
             Exit Sub
         End If
         PrintConsole(Resources2.StringTable.GetString(28054) & Now)
-        DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf15, 0, 0) ' запись базового адреса
-        DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, bufer15, 0, 0) '  контрольное чтение базового адреса 
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf15, 0, 0) ' запись базового адреса
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, bufer15, 0, 0) '  контрольное чтение базового адреса 
 
         ' 0x22 is the status every commit below waits for.
         If bufer15(11) <> &H22 Then
@@ -579,10 +579,10 @@ Partial Public Class MainForm
             bufer40(20) = checks
             ' Order matters: header with the first half, then the second half, then the status
             ' poll. The commit is sent only after a ready status.
-            DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf40, 0, 0) ' запись базового адреса
-            DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf4, 0, 0) ' с блока 80 по FC
-            DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf15, 0, 0) ' запись базового адреса
-            DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, bufer15, 0, 0) '  контрольное чтение базового адреса 
+            Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf40, 0, 0) ' запись базового адреса
+            Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf4, 0, 0) ' с блока 80 по FC
+            Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf15, 0, 0) ' запись базового адреса
+            Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, bufer15, 0, 0) '  контрольное чтение базового адреса 
 
             ' Polls up to 50 times for 0x22. On success, setting i = 50 makes Next end the loop
             ' and also keeps the i = 49 failure check from firing.
@@ -591,15 +591,15 @@ Partial Public Class MainForm
 
                     bufer40(29) = c ' номер страницы
                     bufer40(35) = &H0
-                    DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, bufer40, 0, 0) ' запись базового адреса 
+                    Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, bufer40, 0, 0) ' запись базового адреса 
                     i = 50
                     ' c is a Byte equal to the page number mod 256. It is always even here, so it
                     ' is never 255 and this increment cannot overflow. The wrap is handled only on
                     ' the odd page.
                     c = c + 1
                 Else
-                    DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf15, 0, 0) ' запись базового адреса
-                    DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, bufer15, 0, 0) '  контрольное чтение базового адреса 
+                    Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf15, 0, 0) ' запись базового адреса
+                    Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, bufer15, 0, 0) '  контрольное чтение базового адреса 
                 End If
 
                 If i = 49 Then
@@ -609,8 +609,8 @@ Partial Public Class MainForm
                 End If
             Next
 
-            DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf15, 0, 0) ' запись базового адреса
-            DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, bufer15, 0, 0) '  контрольное чтение базового адреса 
+            Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf15, 0, 0) ' запись базового адреса
+            Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, bufer15, 0, 0) '  контрольное чтение базового адреса 
 
             ' After the commit, waits until the device reports 0x22 or 0x78 before the next page
             ' is sent.
@@ -618,8 +618,8 @@ Partial Public Class MainForm
                 If bufer15(11) = &H22 Or bufer15(11) = &H78 Then
                     i = 50
                 Else
-                    DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf15, 0, 0) ' запись базового адреса
-                    DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, bufer15, 0, 0) '  контрольное чтение базового адреса 
+                    Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf15, 0, 0) ' запись базового адреса
+                    Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, bufer15, 0, 0) '  контрольное чтение базового адреса 
                 End If
                 If i = 49 Then
                     PrintConsole(Hex(bufer15(11)))
@@ -669,15 +669,15 @@ Partial Public Class MainForm
             a = 0
             checks = ComputeCrc8(data)
             bufer40(20) = checks
-            DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf40, 0, 0) ' запись базового адреса
-            DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf4, 0, 0) ' с блока 80 по FC 
-            DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf15, 0, 0) ' запись базового адреса
-            DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, bufer15, 0, 0) '  контрольное чтение базового адреса 
+            Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf40, 0, 0) ' запись базового адреса
+            Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf4, 0, 0) ' с блока 80 по FC 
+            Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf15, 0, 0) ' запись базового адреса
+            Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, bufer15, 0, 0) '  контрольное чтение базового адреса 
             For i = 0 To 50
                 If bufer15(11) = &H22 Then
                     bufer40(29) = c ' номер страницы
                     bufer40(35) = &H1
-                    DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, bufer40, 0, 0) ' запись базового адреса 
+                    Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, bufer40, 0, 0) ' запись базового адреса 
                     i = 50
                     ' Wrap at page 255: c returns to 0 and bufer40(32) = 1 marks the upper 256
                     ' pages. For example, page 300 is sent as c = 44 with bufer40(32) = 1. Without
@@ -689,8 +689,8 @@ Partial Public Class MainForm
                         c = c + 1
                     End If
                 Else
-                    DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf15, 0, 0) ' запись базового адреса
-                    DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, bufer15, 0, 0) '  контрольное чтение базового адреса 
+                    Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf15, 0, 0) ' запись базового адреса
+                    Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, bufer15, 0, 0) '  контрольное чтение базового адреса 
                 End If
 
                 If i = 49 Then
@@ -700,16 +700,16 @@ Partial Public Class MainForm
                 End If
             Next
 
-            DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf15, 0, 0) ' запись базового адреса
-            DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, bufer15, 0, 0) '  контрольное чтение базового адреса 
+            Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf15, 0, 0) ' запись базового адреса
+            Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, bufer15, 0, 0) '  контрольное чтение базового адреса 
 
             For i = 0 To 50
                 If bufer15(11) = &H22 Or bufer15(11) = &H78 Then
                     i = 50
 
                 Else
-                    DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf15, 0, 0) ' запись базового адреса
-                    DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, bufer15, 0, 0) '  контрольное чтение базового адреса 
+                    Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, buf15, 0, 0) ' запись базового адреса
+                    Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, bufer15, 0, 0) '  контрольное чтение базового адреса 
                 End If
                 If i = 49 Then
                     PrintConsole(Hex(bufer15(11)))

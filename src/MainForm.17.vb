@@ -473,11 +473,11 @@ Partial Public Class MainForm
         ' Only the header carries the preamble in bytes 0 to 5, so it is sent first. The tail
         ' holds nothing but six-byte groups. Both calls use the same 177 and the same two trailing
         ' zeros, and the other two patterns use these values too.
-        DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(177, bzero, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, bzero, 0, 0)
         ' Nothing between the two calls looks at the outcome of the first one. Only an exception
         ' thrown by the header call keeps the tail from being sent. There is no handler in this
         ' Sub, so that exception passes straight to the caller.
-        DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(177, bzero_last, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, bzero_last, 0, 0)
     End Sub
     ''' <summary>
     ''' Sends the fixed-word pattern with the same block sizes as the two checkerboard methods. Byte
@@ -959,10 +959,10 @@ Partial Public Class MainForm
 
         ' The header goes first because only it carries the preamble and the one group with the
         ' 0x02, 0x09 lead.
-        DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(177, bzero, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, bzero, 0, 0)
         ' As in the other patterns, the tail is sent regardless of how the header call turned out,
         ' unless that call throws.
-        DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(177, bzero_last, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, bzero_last, 0, 0)
     End Sub
     ''' <summary>
     ''' Same layout as WriteCheckerboard55Pattern, with every 0x55 data byte replaced by 0xAA, its
@@ -1422,9 +1422,9 @@ Partial Public Class MainForm
         bzero_last(125) = &HAA
 
         ' Same order and arguments as the other two patterns: header first, then tail.
-        DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(177, bzero, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, bzero, 0, 0)
         ' An exception from the header call skips this tail call, and it propagates to the caller
         ' because nothing here catches it.
-        DeviceContext.AppGlobals.SpiTransfer.USB_Setup_Write(177, bzero_last, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, bzero_last, 0, 0)
     End Sub
 End Class

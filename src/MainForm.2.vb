@@ -69,7 +69,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
 
@@ -96,8 +96,8 @@ Partial Public Class MainForm
         ComboBox1.SelectedIndex = 0
         Platform = My.Computer.Info.OSFullName
         file_open = False
-        PrintConsole(strings.msg19 & "GARRILIN v" & String.Format(My.Application.Info.Version.ToString) & strings.msg20)
-        PrintConsole(strings.msg21 & Platform)
+        PrintConsole(Messages.LogMessages.msg19 & "GARRILIN v" & String.Format(My.Application.Info.Version.ToString) & Messages.LogMessages.msg20)
+        PrintConsole(Messages.LogMessages.msg21 & Platform)
         PrintConsole(CStr(My.Computer.Registry.GetValue(sys_path_HKLM, "ProductName", Nothing)))
 
         PrintConsole(Messages.LogMessages.msg22)
@@ -108,11 +108,11 @@ Partial Public Class MainForm
         ' Startup stops here before FormIsLoaded is set, so a missing USB library leaves that flag
         ' False.
         If usbfile.Exists = False Then
-            MsgBox(strings.msg23, MsgBoxStyle.Critical, "Error!")
+            MsgBox(Messages.LogMessages.msg23, MsgBoxStyle.Critical, "Error!")
             Me.Close()
             Return
         End If
-        Dim assemblyVersion As String = System.Reflection.AssemblyName.GetAssemblyName(strings.filename).Version.ToString
+        Dim assemblyVersion As String = System.Reflection.AssemblyName.GetAssemblyName(usbfile.FullName).Version.ToString
         FormIsLoaded = True
         ' A missing or unreadable stored buffer is only logged and does not stop startup.
         Try
@@ -131,7 +131,7 @@ Partial Public Class MainForm
     End Sub
 
 
-    Private Sub MainForm_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub MainForm_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         FormIsLoaded = False
     End Sub
 

@@ -14,7 +14,7 @@ Partial Public Class MainForm
     Public writeserial As Boolean
     Public dataopen As Byte()
     Public SpiSize As Integer
-    Public serial As Byte()
+    Public serial As Byte() = New Byte(31) {}
 
     Private Sub Button8_Click(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button8.Click
         If usbconnect Then
@@ -201,13 +201,13 @@ Partial Public Class MainForm
 
                         ToolStripProgressBar1.Maximum = 1023
 
-                        chip_id = Resources2.StringTable.h6WSQJ0C8M(28054) + DateAndTime.Now
+                        chip_id = Resources2.StringTable.GetString(28054) + DateAndTime.Now
                         PrintConsole(chip_id)
                         offset = 0
                         For i = &H0 To &H3FF
 
                             Application.DoEvents()
-                            Timing.HexFileTools.TifyMrOtNp(zadergka)
+                            Timing.HexFileTools.Delay(zadergka)
 
                             ' Block i comes from byte &H80 * i of the file. For example, block 3
                             ' starts at 384.
@@ -224,9 +224,9 @@ Partial Public Class MainForm
 
                         Next
 
-                        chip_id = Resources2.StringTable.h6WSQJ0C8M(28094) + DateAndTime.Now
+                        chip_id = Resources2.StringTable.GetString(28094) + DateAndTime.Now
                         PrintConsole(chip_id)
-                        PrintConsole(Resources2.StringTable.h6WSQJ0C8M(28130))
+                        PrintConsole(Resources2.StringTable.GetString(28130))
                         Application.DoEvents()
                         Thread.Sleep(250)
 
@@ -467,6 +467,14 @@ Partial Public Class MainForm
             Return False
         End If
     End Function
+
+    ' Writes the unit's own serial, as its USB descriptor gives it, into the four 0xFC slots.
+    Public Sub GenerateSerialNumber()
+        Dim ser As Byte() = Core.AppGlobals.SpiTransfer.ReadSerial()
+        For slot As UShort = 0 To 3
+            Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HFC, ser, slot, 0)
+        Next
+    End Sub
     ''' <summary>
     ''' Connects in normal mode. Request &amp;HFC reads the serial in slot 0 (wValue 0), and slots
     ''' 1–3 hold copies of it. If slot 0 is valid, any invalid copy is overwritten from it.
@@ -581,7 +589,7 @@ Partial Public Class MainForm
                                         Else
                                             PrintConsole(Messages.LogMessages.P46mPA57RW)
                                             PrintConsole(Messages.LogMessages.uQImfPlKkx)
-                                            PrintConsole(Resources2.StringTable.h6WSQJ0C8M(28202))
+                                            PrintConsole(Resources2.StringTable.GetString(28202))
                                             ReqSerNum(1)
                                             read_ser()
                                             usbconnect = False
@@ -601,7 +609,7 @@ Partial Public Class MainForm
         For l = 0 To 31
             ' Hex() returns a single digit for values below &H10, so those bytes get a prefix.
             If serial(l) < &H10 Then
-                chip_id = chip_id & Resources2.StringTable.h6WSQJ0C8M(960) & Hex(serial(l))
+                chip_id = chip_id & Resources2.StringTable.GetString(960) & Hex(serial(l))
             Else
                 chip_id = chip_id & Hex(serial(l))
             End If

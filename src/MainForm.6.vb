@@ -54,8 +54,8 @@ Partial Public Class MainForm
 
                         If array2(1) = serial(4) Then
                             AppGlobals.SpiTransfer.USB_Setup_Write_CMD(143, 0, 0)
-                            PrintConsole(StringTable.Locale(29962))
-                            Button13.Text = StringTable.Locale(30014)
+                            PrintConsole(StringTable.GetString(29962))
+                            Button13.Text = StringTable.GetString(30014)
                             RadioButton1.Enabled = False
                             RadioButton2.Enabled = False
                             RadioButton3.Enabled = False
@@ -72,12 +72,12 @@ Partial Public Class MainForm
                             Button52.Visible = False
 
                             SendDeviceConfig()
-                            PrintConsole(StringTable.Locale(29476))
-                            PrintConsole(StringTable.Locale(29546))
+                            PrintConsole(StringTable.GetString(29476))
+                            PrintConsole(StringTable.GetString(29546))
                         Else
-                            PrintConsole(StringTable.Locale(30040))
-                            PrintConsole(StringTable.Locale(30096))
-                            PrintConsole(StringTable.Locale(30172))
+                            PrintConsole(StringTable.GetString(30040))
+                            PrintConsole(StringTable.GetString(30096))
+                            PrintConsole(StringTable.GetString(30172))
                             RadioButton1.Enabled = False
                             RadioButton2.Enabled = False
                             RadioButton3.Enabled = False
@@ -92,13 +92,13 @@ Partial Public Class MainForm
                             Button12.Enabled = False
                             Button13.Enabled = False
                             Button52.Visible = False
-                            Button13.Text = StringTable.Locale(30014)
+                            Button13.Text = StringTable.GetString(30014)
 
                         End If
 
                     End If
                 Else
-                    PrintConsole(StringTable.Locale(30204))
+                    PrintConsole(StringTable.GetString(30204))
 
                     RadioButton1.Enabled = False
                     RadioButton2.Enabled = False
@@ -114,7 +114,7 @@ Partial Public Class MainForm
                     Button12.Enabled = False
                     Button13.Enabled = False
                     Button52.Visible = False
-                    Button13.Text = StringTable.Locale(30014)
+                    Button13.Text = StringTable.GetString(30014)
                 End If
             End If
 
@@ -147,8 +147,8 @@ Partial Public Class MainForm
 
                     If array2(0) = serial(4) Then
                         AppGlobals.SpiTransfer.USB_Setup_Write_CMD(143, 0, 0)
-                        PrintConsole(StringTable.Locale(30328))
-                        Button13.Text = StringTable.Locale(30014)
+                        PrintConsole(StringTable.GetString(30328))
+                        Button13.Text = StringTable.GetString(30014)
                         RadioButton1.Enabled = False
                         RadioButton2.Enabled = False
                         RadioButton3.Enabled = False
@@ -164,9 +164,9 @@ Partial Public Class MainForm
                         Button13.Enabled = True
                         Button52.Visible = False
                     Else
-                        PrintConsole(StringTable.Locale(30372))
-                        PrintConsole(StringTable.Locale(30096))
-                        PrintConsole(StringTable.Locale(30172))
+                        PrintConsole(StringTable.GetString(30372))
+                        PrintConsole(StringTable.GetString(30096))
+                        PrintConsole(StringTable.GetString(30172))
                         RadioButton1.Enabled = False
                         RadioButton2.Enabled = False
                         RadioButton3.Enabled = False
@@ -181,7 +181,7 @@ Partial Public Class MainForm
                         Button12.Enabled = False
                         Button13.Enabled = False
                         Button52.Visible = False
-                        Button13.Text = StringTable.Locale(30014)
+                        Button13.Text = StringTable.GetString(30014)
                     End If
                 End If
             End If
@@ -190,8 +190,8 @@ Partial Public Class MainForm
                 ' Modes 0 to 3 send command 143 with value 0 unconditionally before their controls
                 ' are updated.
                 AppGlobals.SpiTransfer.USB_Setup_Write_CMD(143, 0, 0)
-                PrintConsole(StringTable.Locale(30420))
-                Button13.Text = StringTable.Locale(30014)
+                PrintConsole(StringTable.GetString(30420))
+                Button13.Text = StringTable.GetString(30014)
                 RadioButton1.Enabled = False
                 RadioButton2.Enabled = False
                 RadioButton3.Enabled = False
@@ -208,7 +208,7 @@ Partial Public Class MainForm
             End If
             If ComboBox1.SelectedIndex = 2 Then
                 AppGlobals.SpiTransfer.USB_Setup_Write_CMD(143, 0, 0)
-                PrintConsole(StringTable.Locale(30464))
+                PrintConsole(StringTable.GetString(30464))
                 Button13.Text = ""
                 RadioButton1.Enabled = False
                 RadioButton2.Enabled = False
@@ -225,7 +225,7 @@ Partial Public Class MainForm
             End If
             If ComboBox1.SelectedIndex = 1 Then
                 AppGlobals.SpiTransfer.USB_Setup_Write_CMD(143, 0, 0)
-                PrintConsole(StringTable.Locale(30508))
+                PrintConsole(StringTable.GetString(30508))
                 Button13.Text = LogMessages.Mode1ButtonText
                 RadioButton1.Enabled = False
                 RadioButton2.Enabled = False
@@ -242,7 +242,7 @@ Partial Public Class MainForm
             End If
             If ComboBox1.SelectedIndex = 0 Then
                 AppGlobals.SpiTransfer.USB_Setup_Write_CMD(143, 0, 0)
-                PrintConsole(StringTable.Locale(30552))
+                PrintConsole(StringTable.GetString(30552))
                 Button13.Text = LogMessages.Mode0ButtonText
                 RadioButton1.Enabled = True
                 RadioButton2.Enabled = True
@@ -321,9 +321,9 @@ Partial Public Class MainForm
             ' i / 255 is floating division, so the percentage runs from 0 to 100 and fits in a
             ' Byte.
             pr_int2 = i / 255 * 100
-            ToolStripStatusLabel1.Text = CStr(pr_int2) + StringTable.Locale(27086)
+            ToolStripStatusLabel1.Text = CStr(pr_int2) + StringTable.GetString(27086)
         Next
-        PrintConsole(StringTable.Locale(30596) + Now())
+        PrintConsole(StringTable.GetString(30596) + Now())
         hex_viwer(dataopen, 0, 255)
     End Sub
 
@@ -331,7 +331,7 @@ Partial Public Class MainForm
 
         ' InputBox returns an empty string when cancelled. That empty string is passed on as the
         ' password.
-        Dim text As String = InputBox(StringTable.Locale(30634), "", "")
+        Dim text As String = InputBox(StringTable.GetString(30634), "", "")
 
         Try
             Dim text3 As String = text
@@ -342,7 +342,7 @@ Partial Public Class MainForm
             Dim ee() As Byte = encod.EncryptData(dataopen)
             dataopen = ee
 
-            text3 = StringTable.Locale(30680)
+            text3 = StringTable.GetString(30680)
         Catch ex As Exception
 
         End Try
@@ -387,7 +387,7 @@ Partial Public Class MainForm
             ' printed.
             AppGlobals.SpiTransfer.USB_Setup_Read(141, count2, 0, 0)
         Next
-        PrintConsole(StringTable.Locale(30596) + Now())
+        PrintConsole(StringTable.GetString(30596) + Now())
 
         PrintConsole(count2(0))
     End Sub
@@ -415,7 +415,7 @@ Partial Public Class MainForm
         ' back through the same request.
         AppGlobals.SpiTransfer.USB_Setup_Write(138, New Byte(1) {}, &H5000, 10)
         AppGlobals.SpiTransfer.USB_Setup_Read(138, dataopen, 0, 0)
-        PrintConsole(StringTable.Locale(7474))
+        PrintConsole(StringTable.GetString(7474))
     End Sub
     Private Sub ResetDevice(ByVal e As Object, ByVal o As EventArgs)
         AppGlobals.SpiTransfer.USB_Setup_Write_CMD(139, 0, 0)
@@ -436,7 +436,7 @@ Partial Public Class MainForm
     Private Sub ShowDeviceDialog(ByVal e As Object, ByVal o As EventArgs) Handles Button16.Click
         If usbconnect = True Then
 
-            My.Forms.device.ShowDialog(Me)
+            My.Forms.Registers.ShowDialog(Me)
 
         Else
             PrintConsole(LogMessages.DeviceNotConnected)
@@ -458,7 +458,7 @@ Partial Public Class MainForm
         ' Command 134 with value 1 comes first, followed by a 250 ms wait, before the speed is
         ' sent with command 143. The same order is used in readspi.
         AppGlobals.SpiTransfer.USB_Setup_Write_CMD(134, 1, 0)
-        HexFileTools.delay_ms(250)
+        HexFileTools.Delay(250)
         AppGlobals.SpiTransfer.USB_Setup_Write_CMD(143, speed_spi, 0)
 
         ' Command 129 with value 1 comes before the transfer and value 2 after it, bracketing the
@@ -494,7 +494,7 @@ Partial Public Class MainForm
 
             ToolStripProgressBar1.Value = i
             percent = i / ((SizeSpi / 16384) - 1) * 100
-            ToolStripStatusLabel1.Text = CStr(percent) + StringTable.Locale(27086)
+            ToolStripStatusLabel1.Text = CStr(percent) + StringTable.GetString(27086)
         Next
 
         buf = LogMessages.BlankCheckEnd + Now()
@@ -529,7 +529,7 @@ finished:
         Dim count_i As Integer = 0
         Dim de(0) As Byte
         AppGlobals.SpiTransfer.USB_Setup_Write_CMD(134, 1, 0)
-        HexFileTools.delay_ms(250)
+        HexFileTools.Delay(250)
         AppGlobals.SpiTransfer.USB_Setup_Write_CMD(143, speed_spi, 0)
         ToolStripProgressBar1.Maximum = (count_read_spi / 16384) - 1
         ToolStripProgressBar1.ForeColor = Color.Green
@@ -547,7 +547,7 @@ finished:
             Array.Copy(buff_flash, 0, tmp_array_flash, start_count, 16384)
             ToolStripProgressBar1.Value = v
             percent = v / ((count_read_spi / 16384) - 1) * 100
-            ToolStripStatusLabel1.Text = CStr(percent) + StringTable.Locale(27086)
+            ToolStripStatusLabel1.Text = CStr(percent) + StringTable.GetString(27086)
         Next
         buf = LogMessages.ReadEnd + Now()
         PrintConsole(buf)

@@ -31,7 +31,7 @@ Partial Public Class MainForm
         indexi = 0
         indexii = 0
         AppGlobals.SpiTransfer.USB_Setup_Write_CMD(&H86, 1, 0)
-        HexFileTools.Sleep(250)
+        HexFileTools.Delay(250)
         ' The &HFB block starts with its ninth byte at 0. It switches to 1 at the halfway point
         ' below and is set back to 0 after the loop.
         AppGlobals.SpiTransfer.USB_Setup_Write(&HFB, {&H6, &H2, &H5, &H0, &H1, &H8, &HF4, &H2, &H0, &H0, &H0, &H0}, 0, 0)
@@ -100,7 +100,7 @@ Partial Public Class MainForm
         Dim flaging As Boolean = False
         Dim percent As Byte = 0
         AppGlobals.SpiTransfer.USB_Setup_Write_CMD(&H86, &H1, 0)
-        HexFileTools.Sleep(250)
+        HexFileTools.Delay(250)
         AppGlobals.SpiTransfer.USB_Setup_Write_CMD(&H8F, speed_spi, 0)
         ToolStripProgressBar1.Maximum = 40000
         ToolStripProgressBar1.ForeColor = Color.Green
@@ -179,7 +179,7 @@ selesaierase:
         End If
 
         AppGlobals.SpiTransfer.USB_Setup_Write_CMD(&H86, &H1, 0)
-        HexFileTools.Sleep(250)
+        HexFileTools.Delay(250)
 
         lennow = dataverify.Length
 
@@ -258,8 +258,8 @@ selesaidong:
 
         ' The file goes into FwBin, while the encryption below works on dataopen.
         FwBin = HexFileTools.DownloadBytes("spi flash")
-        If (HexFileTools.ReadFileName <> Nothing) Then
-            PrintConsole(HexFileTools.ReadFileName)
+        If (HexFileTools.LastError <> Nothing) Then
+            PrintConsole(HexFileTools.LastError)
         End If
 
 

@@ -1,8 +1,7 @@
 Imports Newtonsoft.Json
 Imports Resources2
 Imports Messages
-Imports DeviceContext.AppGlobals
-
+Imports Core.AppGlobals
 Partial Public Class MainForm
     Inherits Form
 
@@ -16,7 +15,7 @@ Partial Public Class MainForm
         Dim checksum As Byte = 0
         Dim data(255) As Byte
         Dim str As String = CStr(0)
-        str = StringTable.EngTxt(30714) & Now
+        str = StringTable.GetString(30714) & Now
         PrintConsole(str)
 
         SpiTransfer.USB_Setup_Write(&H89, New Byte() {&H90, &H40}, &H4A00, 0)
@@ -52,11 +51,11 @@ Partial Public Class MainForm
         Next
 
         If in_buf(0) = 64 Then
-            str = StringTable.EngTxt(30776) & Now
+            str = StringTable.GetString(30776) & Now
             PrintConsole(str)
-            PrintConsole(StringTable.EngTxt(27128))
+            PrintConsole(StringTable.GetString(27128))
         Else
-            PrintConsole(StringTable.EngTxt(30750))
+            PrintConsole(StringTable.GetString(30750))
         End If
 
     End Sub
@@ -107,7 +106,7 @@ Partial Public Class MainForm
 
         ToolStripProgressBar1.Maximum = 383
         ToolStripProgressBar1.ForeColor = Color.Green
-        str = StringTable.EngTxt(28054) & Now
+        str = StringTable.GetString(28054) & Now
         PrintConsole(str)
 
         ' start_bank is a Double but only takes whole values 0..255, so it still converts to a
@@ -133,7 +132,7 @@ Partial Public Class MainForm
             ToolStripProgressBar1.Value = start_bank
             ' The Double result is rounded into a Byte; bank 128 gives 33.42, shown as 33.
             checksum = (start_bank / 383) * 100
-            ToolStripStatusLabel1.Text = checksum & StringTable.EngTxt(27086)
+            ToolStripStatusLabel1.Text = checksum & StringTable.GetString(27086)
 
         Next
         ' After {&H90, &H60}, bank numbers 0..127 map to image offsets 65536..98303.
@@ -151,14 +150,14 @@ Partial Public Class MainForm
             SpiTransfer.USB_Setup_Write(&H89, data, &H4A94, 256)
             ToolStripProgressBar1.Value = k + 255
             checksum = ((k + 255) / 383) * 100
-            ToolStripStatusLabel1.Text = checksum & StringTable.EngTxt(27086)
+            ToolStripStatusLabel1.Text = checksum & StringTable.GetString(27086)
 
         Next
 
-        str = StringTable.EngTxt(28094) & Now
+        str = StringTable.GetString(28094) & Now
         PrintConsole(str)
 
-        PrintConsole(StringTable.EngTxt(28130))
+        PrintConsole(StringTable.GetString(28130))
         Return 1
     End Function
 
@@ -192,7 +191,7 @@ Partial Public Class MainForm
         buf_ = New Byte(255) {}
         Dim bufi As Byte() = New Byte(255) {}
 
-        str = StringTable.EngTxt(28684) & Now
+        str = StringTable.GetString(28684) & Now
         PrintConsole(str)
         ' The first 256 banks are read in the {&H90, &H40} mapping, the same one used when
         ' they were written.
@@ -208,14 +207,14 @@ Partial Public Class MainForm
             Array.Copy(dataVerifyRtd2120, addr_high, bufi, 0, 256)
             For n = 0 To 255 Step 1
                 If bufi(n) <> buf_(n) Then
-                    PrintConsole(StringTable.EngTxt(31230))
+                    PrintConsole(StringTable.GetString(31230))
                     GoTo exitEVF
                 End If
             Next
 
             ToolStripProgressBar1.Value = j
             checksum = (j / 383) * 100
-            ToolStripStatusLabel1.Text = checksum & StringTable.EngTxt(27086)
+            ToolStripStatusLabel1.Text = checksum & StringTable.GetString(27086)
         Next
         ' The second 32 KiB is read in the {&H90, &H60} mapping and compared with image offset
         ' 65536 onward.
@@ -232,20 +231,20 @@ Partial Public Class MainForm
 
             For n = 0 To 255 Step 1
                 If bufi(n) <> buf_(n) Then
-                    PrintConsole(StringTable.EngTxt(31230))
+                    PrintConsole(StringTable.GetString(31230))
                     GoTo exitEVF
                 End If
             Next
 
             ToolStripProgressBar1.Value = m + 255
             checksum = ((m + 255) / 383) * 100
-            ToolStripStatusLabel1.Text = checksum & StringTable.EngTxt(27086)
+            ToolStripStatusLabel1.Text = checksum & StringTable.GetString(27086)
         Next
 
-        str = StringTable.EngTxt(28798) & Now
+        str = StringTable.GetString(28798) & Now
         PrintConsole(str)
 
-        PrintConsole(StringTable.EngTxt(28832))
+        PrintConsole(StringTable.GetString(28832))
 exitEVF:
 
     End Sub
@@ -298,7 +297,7 @@ exitEVF:
 
             ToolStripProgressBar1.Value = k
             checksum = (k / 383) * 100
-            ToolStripStatusLabel1.Text = checksum & StringTable.EngTxt(27086)
+            ToolStripStatusLabel1.Text = checksum & StringTable.GetString(27086)
         Next
         SpiTransfer.USB_Setup_Write(&H89, New Byte() {&H90, &H60}, &H4A00, 0)
         For k = 0 To 127 Step 1
@@ -318,7 +317,7 @@ exitEVF:
 
             ToolStripProgressBar1.Value = k + 255
             checksum = ((k + 255) / 383) * 100
-            ToolStripStatusLabel1.Text = checksum & StringTable.EngTxt(27086)
+            ToolStripStatusLabel1.Text = checksum & StringTable.GetString(27086)
         Next
 
         str = LogMessages.BlankCheckDone & Now
@@ -367,7 +366,7 @@ exitBCH:
             Array.Copy(buf_, 0, readingdata, addr_high, 256)
             ToolStripProgressBar1.Value = i
             timereadrtd = (i / 383) * 100
-            ToolStripStatusLabel1.Text = timereadrtd & StringTable.EngTxt(27086)
+            ToolStripStatusLabel1.Text = timereadrtd & StringTable.GetString(27086)
 
         Next
         SpiTransfer.USB_Setup_Write(&H89, New Byte() {&H90, &H60}, &H4A00, 0)
@@ -384,7 +383,7 @@ exitBCH:
 
             ToolStripProgressBar1.Value = i + 255
             timereadrtd = ((i + 255) / 383) * 100
-            ToolStripStatusLabel1.Text = timereadrtd & StringTable.EngTxt(27086)
+            ToolStripStatusLabel1.Text = timereadrtd & StringTable.GetString(27086)
         Next
         str = LogMessages.ReadDone & Now
         PrintConsole(str)
@@ -430,8 +429,8 @@ exitBCH:
         ' Only the checked transition is handled; unchecking leaves Button13 enabled with its
         ' new text.
         If (RadioButton11.Checked) Then
-            PrintConsole(StringTable.EngTxt(31258))
-            Button13.Text = StringTable.EngTxt(27938)
+            PrintConsole(StringTable.GetString(31258))
+            Button13.Text = StringTable.GetString(27938)
             Button13.Enabled = True
         End If
     End Sub

@@ -123,7 +123,7 @@ Partial Public Class MainForm
         Catch ex As Exception
             ' On any failure the message is left in TextError and the function returns Nothing, so
             ' callers must check for Nothing.
-            Timing.HexFileTools.TextError = ex.Message
+            Timing.HexFileTools.LastError = ex.Message
         End Try
         Return Nothing
     End Function

@@ -30,9 +30,9 @@ Public Class StatusRegisterForm
     Private Sub StatusRegisterForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'read register from the flash
-        AppGlobals.SPI.USB_Setup_Write_CMD(134, 1, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(134, 1, 0)
         ' Pause after entering program mode, before the first SPI command.
-        HexFileTools.Sleep(250)
+        HexFileTools.Delay(250)
 
         'first the SR-1 register
         readStatusRegister()
@@ -44,7 +44,7 @@ Public Class StatusRegisterForm
         readStatusRegister3()
 
         'end and release the program mode
-        AppGlobals.SPI.USB_Setup_Write_CMD(134, 0, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(134, 0, 0)
 
     End Sub
 
@@ -53,15 +53,15 @@ Public Class StatusRegisterForm
     ''' bytes go out with 130, and the reply is read with 131 before the closing call.
     ''' </summary>
     Private Sub readStatusRegister()
-        AppGlobals.SPI.USB_Setup_Write_CMD(129, 1, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(129, 1, 0)
 
         'Read of Status Register
-        AppGlobals.SPI.USB_Setup_Write(130, New Byte() {5}, 0, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write(130, New Byte() {5}, 0, 0)
         ' The buffer must be filled before the checkboxes are set, because the change handlers
         ' below read and modify this same byte.
-        AppGlobals.SPI.USB_Setup_Read(131, StatusReg1, 0, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Read(131, StatusReg1, 0, 0)
 
-        AppGlobals.SPI.USB_Setup_Write_CMD(129, 2, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(129, 2, 0)
 
         '1 sprp(0)
         If (StatusReg1(0) And &H80) = &H80 Then
@@ -126,12 +126,12 @@ Public Class StatusRegisterForm
     ''' StatusReg2.
     ''' </summary>
     Private Sub readConfigurationRegister()
-        AppGlobals.SPI.USB_Setup_Write_CMD(129, 1, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(129, 1, 0)
         'Read of Status Register
-        AppGlobals.SPI.USB_Setup_Write(130, New Byte() {53}, 0, 0)
-        AppGlobals.SPI.USB_Setup_Read(131, StatusReg2, 0, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write(130, New Byte() {53}, 0, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Read(131, StatusReg2, 0, 0)
 
-        AppGlobals.SPI.USB_Setup_Write_CMD(129, 2, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(129, 2, 0)
 
         '1 sus2
         If (StatusReg2(0) And &H80) = &H80 Then
@@ -193,12 +193,12 @@ Public Class StatusRegisterForm
     Private Sub readStatusRegister3()
         ' SR-3 is read into a local buffer, so the value is gone once the checkboxes are set.
         Dim data(0) As Byte
-        AppGlobals.SPI.USB_Setup_Write_CMD(129, 1, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(129, 1, 0)
         'Read of Status Register
-        AppGlobals.SPI.USB_Setup_Write(130, New Byte() {21}, 0, 0)
-        AppGlobals.SPI.USB_Setup_Read(131, data, 0, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write(130, New Byte() {21}, 0, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Read(131, data, 0, 0)
 
-        AppGlobals.SPI.USB_Setup_Write_CMD(129, 2, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(129, 2, 0)
 
         '1 lb3
         If (data(0) And &H80) = &H80 Then
@@ -270,56 +270,56 @@ Public Class StatusRegisterForm
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         'lock but before start program mode
-        AppGlobals.SPI.USB_Setup_Write_CMD(134, 1, 0)
-        HexFileTools.Sleep(250)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(134, 1, 0)
+        HexFileTools.Delay(250)
 
         'start with register 1
-        AppGlobals.SPI.USB_Setup_Write_CMD(129, 1, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(129, 1, 0)
         ' Write Enable (6) must go before the status write that follows it, or the chip ignores
         ' that write.
-        AppGlobals.SPI.USB_Setup_Write(130, New Byte() {6}, 0, 0)
-        AppGlobals.SPI.USB_Setup_Write_CMD(129, 2, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write(130, New Byte() {6}, 0, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(129, 2, 0)
 
         'now write new SR-1
-        AppGlobals.SPI.USB_Setup_Write_CMD(129, 1, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(129, 1, 0)
         ' Sends opcode 1 followed by the whole edited SR-1 byte. Bits the user cannot toggle, such
         ' as the disabled CheckBox7 and CheckBox8, are written back exactly as last read.
-        AppGlobals.SPI.USB_Setup_Write(130, New Byte() {1, StatusReg1(0)}, 0, 0)
-        AppGlobals.SPI.USB_Setup_Write_CMD(129, 2, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write(130, New Byte() {1, StatusReg1(0)}, 0, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(129, 2, 0)
 
 
         'secound save with Write Enable
-        AppGlobals.SPI.USB_Setup_Write_CMD(129, 1, 0)
-        AppGlobals.SPI.USB_Setup_Write(130, New Byte() {6}, 0, 0)
-        AppGlobals.SPI.USB_Setup_Write_CMD(129, 2, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(129, 1, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write(130, New Byte() {6}, 0, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(129, 2, 0)
 
-        AppGlobals.SPI.USB_Setup_Write_CMD(129, 1, 0)
-        AppGlobals.SPI.USB_Setup_Write(130, New Byte() {&H50}, 0, 0)
-        AppGlobals.SPI.USB_Setup_Write_CMD(129, 2, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(129, 1, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write(130, New Byte() {&H50}, 0, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(129, 2, 0)
 
         'and write
-        HexFileTools.Sleep(250)
+        HexFileTools.Delay(250)
         ' Write Enable is sent again before the SR-2 write, because each status write needs its
         ' own enable.
-        AppGlobals.SPI.USB_Setup_Write_CMD(129, 1, 0)
-        AppGlobals.SPI.USB_Setup_Write(130, New Byte() {6}, 0, 0)
-        AppGlobals.SPI.USB_Setup_Write_CMD(129, 2, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(129, 1, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write(130, New Byte() {6}, 0, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(129, 2, 0)
 
 
         '---------------second register -----------------------
 
         'start with register 2
-        AppGlobals.SPI.USB_Setup_Write_CMD(129, 1, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(129, 1, 0)
         ' Sends &H31 with the whole edited SR-2 byte. SR-3 is never written back, because its
         ' checkboxes have no handlers and its byte is not stored.
-        AppGlobals.SPI.USB_Setup_Write(130, New Byte() {&H31, StatusReg2(0)}, 0, 0)
-        AppGlobals.SPI.USB_Setup_Write_CMD(129, 2, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write(130, New Byte() {&H31, StatusReg2(0)}, 0, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(129, 2, 0)
 
         'end pr. mode
-        HexFileTools.Sleep(250)
+        HexFileTools.Delay(250)
         ' Leaves program mode only after the final pause, so the last write has time to finish
         ' first.
-        AppGlobals.SPI.USB_Setup_Write_CMD(134, 0, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(134, 0, 0)
 
     End Sub
 
@@ -330,8 +330,8 @@ Public Class StatusRegisterForm
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
         'read register from the flash
-        AppGlobals.SPI.USB_Setup_Write_CMD(134, 1, 0)
-        HexFileTools.Sleep(250)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(134, 1, 0)
+        HexFileTools.Delay(250)
 
         'first the SR-1 register
         readStatusRegister()
@@ -342,7 +342,7 @@ Public Class StatusRegisterForm
         readStatusRegister3()
 
         'end and release the program mode
-        AppGlobals.SPI.USB_Setup_Write_CMD(134, 0, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(134, 0, 0)
 
     End Sub
 
@@ -534,9 +534,9 @@ Public Class StatusRegisterForm
 
         '0011 1000 = &H38
 
-        AppGlobals.SPI.USB_Setup_Write_CMD(129, 1, 0)
-        AppGlobals.SPI.USB_Setup_Write(130, New Byte() {&H38}, 0, 0)
-        AppGlobals.SPI.USB_Setup_Write_CMD(129, 2, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(129, 1, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write(130, New Byte() {&H38}, 0, 0)
+        AppGlobals.SpiTransfer.USB_Setup_Write_CMD(129, 2, 0)
 
     End Sub
 

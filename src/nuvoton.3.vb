@@ -7,20 +7,20 @@ Partial Public Class nuvoton
 
     Private Sub OnWriteConfigClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim datarecv(9) As Byte
-        AppSession.DeviceSession.SpiTransfer.USB_Setup_Write(&HB1, {&HD, &H0, &H4, &H0, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, {&HD, &H0, &H4, &H0, &H0}, 0, 0)
     End Sub
 
 
     Private Sub OnWriteCommand9Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        AppSession.DeviceSession.SpiTransfer.USB_Setup_Write(&HB1, {&H9, &H3, &H0, &H0, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, {&H9, &H3, &H0, &H0, &H0}, 0, 0)
     End Sub
 
 
     Private Sub OnReadBlockOneClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         Dim datarecv(9) As Byte
-        AppSession.DeviceSession.SpiTransfer.USB_Setup_Write(&HB1, {&H3, &H11, &H0, &H0, &H0}, 0, 0)
-        AppSession.DeviceSession.SpiTransfer.USB_Setup_Read(&HB2, datarecv, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, {&H3, &H11, &H0, &H0, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, datarecv, 0, 0)
         ' Only bytes 5 to 9 of the 10-byte reply are shown. Hex drops leading zeros, so &H0A
         ' prints as "A" and field widths vary.
         Label12.Text = Hex(datarecv(5)) + ":" + Hex(datarecv(6)) + ":" + Hex(datarecv(7)) + ":" + Hex(datarecv(8)) + ":" + Hex(datarecv(9))
@@ -30,16 +30,16 @@ Partial Public Class nuvoton
     Private Sub OnReadBlockTwoClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         Dim datarecv(9) As Byte
-        AppSession.DeviceSession.SpiTransfer.USB_Setup_Write(&HB1, {&H9, &H49, &H6, &H0, &H0}, 2, 0)
-        AppSession.DeviceSession.SpiTransfer.USB_Setup_Read(&HB2, datarecv, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, {&H9, &H49, &H6, &H0, &H0}, 2, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, datarecv, 0, 0)
         Label13.Text = Hex(datarecv(5)) + ":" + Hex(datarecv(6)) + ":" + Hex(datarecv(7)) + ":" + Hex(datarecv(8)) + ":" + Hex(datarecv(9))
     End Sub
 
     Private Sub OnReadBlockThreeClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         Dim datarecv(9) As Byte
-        AppSession.DeviceSession.SpiTransfer.USB_Setup_Write(&HB1, {&HB, &H0, &H0, &H0, &H0}, 0, 0)
-        AppSession.DeviceSession.SpiTransfer.USB_Setup_Read(&HB2, datarecv, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, {&HB, &H0, &H0, &H0, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, datarecv, 0, 0)
         Label18.Text = Hex(datarecv(5)) + ":" + Hex(datarecv(6)) + ":" + Hex(datarecv(7)) + ":" + Hex(datarecv(8)) + ":" + Hex(datarecv(9))
 
     End Sub
@@ -47,8 +47,8 @@ Partial Public Class nuvoton
     Private Sub OnReadBlockFourClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         Dim datarecv(9) As Byte
-        AppSession.DeviceSession.SpiTransfer.USB_Setup_Write(&HB1, {&HC, &H49, &H6, &H0, &H0}, 1, 0)
-        AppSession.DeviceSession.SpiTransfer.USB_Setup_Read(&HB2, datarecv, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, {&HC, &H49, &H6, &H0, &H0}, 1, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, datarecv, 0, 0)
         Label14.Text = Hex(datarecv(5)) + ":" + Hex(datarecv(6)) + ":" + Hex(datarecv(7)) + ":" + Hex(datarecv(8)) + ":" + Hex(datarecv(9))
     End Sub
 
@@ -85,9 +85,9 @@ Partial Public Class nuvoton
             data3(b + 5) = &H0
         Next
 
-        AppSession.DeviceSession.SpiTransfer.USB_Setup_Write(&HB1, data2, 0, 0)
-        AppSession.DeviceSession.SpiTransfer.USB_Setup_Write(&HB1, data3, 0, 0)
-        AppSession.DeviceSession.SpiTransfer.USB_Setup_Read(&HB2, datarecv, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, data2, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, data3, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB2, datarecv, 0, 0)
     End Sub
 
     ''' <summary>
@@ -117,7 +117,7 @@ Partial Public Class nuvoton
         Next
 
 
-        AppSession.DeviceSession.SpiTransfer.USB_Setup_Write(&HB1, data, 0, 0)
-        AppSession.DeviceSession.SpiTransfer.USB_Setup_Write(&HB1, data2, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, data, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, data2, 0, 0)
     End Sub
 End Class

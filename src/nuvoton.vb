@@ -27,10 +27,10 @@ Partial Public Class nuvoton
         ' In VB, k(9) declares ten bytes, indices 0 to 9. The label line reads k(9), so a smaller
         ' array would throw IndexOutOfRangeException there.
         Dim k(9) As Byte
-        AppSession.DeviceSession.SPI.USB_Setup_Write(177, {12, 1, 0, 0, 0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, {12, 1, 0, 0, 0}, 0, 0)
         ' The read must come after the write so that the label shows the reply to this button's
         ' command.
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, k, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, k, 0, 0)
         ' Hex does not pad, so the bytes 0A and 00 show as "A 0". Bytes 0 to 4 of the reply are
         ' read but never displayed.
         Label1.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
@@ -41,29 +41,29 @@ Partial Public Class nuvoton
         Dim k(9) As Byte
         ' This command is six bytes long and passes 1 as the third write argument, unlike the
         ' other handlers. Keep both as they are when editing.
-        AppSession.DeviceSession.SPI.USB_Setup_Write(177, {0, 9, 1, 0, 0, 0}, 1, 0)
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, k, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, {0, 9, 1, 0, 0, 0}, 1, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, k, 0, 0)
         Label2.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
     End Sub
 
     Private Sub ReadStatusCommand0B(sender As Object, e As EventArgs) Handles Button3.Click
         Dim k(9) As Byte
-        AppSession.DeviceSession.SPI.USB_Setup_Write(177, {0, 11, &HF0, 7, 1, 0}, 0, 0)
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, k, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, {0, 11, &HF0, 7, 1, 0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, k, 0, 0)
         Label3.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
     End Sub
 
     Private Sub ReadStatusCommand11(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button20.Click
         Dim k(9) As Byte
-        AppSession.DeviceSession.SPI.USB_Setup_Write(177, {11, 0, 8, 1, 0}, 0, 0)
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, k, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, {11, 0, 8, 1, 0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, k, 0, 0)
         Label20.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
     End Sub
 
     Private Sub ReadStatusCommand09Ext(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button21.Click
         Dim k(9) As Byte
-        AppSession.DeviceSession.SPI.USB_Setup_Write(177, {9, &HEB, 7, 0, 0}, 0, 0)
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, k, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, {9, &HEB, 7, 0, 0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, k, 0, 0)
         Label21.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
     End Sub
 
@@ -71,43 +71,43 @@ Partial Public Class nuvoton
         Dim k(9) As Byte
         ' Command lengths vary from five to seven bytes across handlers, so copy each array
         ' exactly rather than padding or trimming it to a common size.
-        AppSession.DeviceSession.SPI.USB_Setup_Write(177, {2, 0, 9, 1, 0, 0, 0}, 0, 0)
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, k, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, {2, 0, 9, 1, 0, 0, 0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, k, 0, 0)
         Label22.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
     End Sub
 
     Private Sub ReadStatusCommand13A(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button24.Click
         Dim k(9) As Byte
-        AppSession.DeviceSession.SPI.USB_Setup_Write(177, {13, &H77, 0, 1, 0}, 0, 0)
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, k, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, {13, &H77, 0, 1, 0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, k, 0, 0)
         Label24.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
     End Sub
 
     Private Sub ReadStatusCommand09B(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button23.Click
         Dim k(9) As Byte
-        AppSession.DeviceSession.SPI.USB_Setup_Write(177, {9, &H6B, 0, 0, 0}, 0, 0)
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, k, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, {9, &H6B, 0, 0, 0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, k, 0, 0)
         Label23.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
     End Sub
 
     Private Sub ReadStatusCommand13B(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button25.Click
         Dim k(9) As Byte
-        AppSession.DeviceSession.SPI.USB_Setup_Write(177, {13, &HB1, 0, 1, 0}, 0, 0)
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, k, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, {13, &HB1, 0, 1, 0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, k, 0, 0)
         Label25.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
     End Sub
 
     Private Sub ReadStatusCommand13C(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button27.Click
         Dim k(9) As Byte
-        AppSession.DeviceSession.SPI.USB_Setup_Write(177, {13, &HFF, 0, 0, 2}, 0, 0)
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, k, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, {13, &HFF, 0, 0, 2}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, k, 0, 0)
         Label27.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
     End Sub
 
     Private Sub ReadStatusCommand13D(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button26.Click
         Dim k(9) As Byte
-        AppSession.DeviceSession.SPI.USB_Setup_Write(177, {13, 0, 0, 0, 0}, 0, 0)
-        AppSession.DeviceSession.SPI.USB_Setup_Read(178, k, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, {13, 0, 0, 0, 0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, k, 0, 0)
         Label26.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
     End Sub
 End Class
