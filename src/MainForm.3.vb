@@ -160,6 +160,134 @@ Partial Public Class MainForm
         End If
     End Sub
 
+    ' Finds the chip of the current mode and enables Read, Erase, Blank check, Write and Verify.
+    Private Sub Button13_Click(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button13.Click
+        If usbconnect Then
+            If ((ComboBox1.SelectedIndex = 0) And (RadioButton1.Checked)) Or ((ComboBox1.SelectedIndex = 0) And (RadioButton3.Checked)) Then
+                Dim tmp_buff(&H7F) As Byte
+                ' The chip is there when it answers the read of block 0 in full.
+                connect9012 = (Core.AppGlobals.SpiTransfer.USB_Setup_Read(&H91, tmp_buff, 0, 0) = &H80)
+                If connect9012 Then
+                    PrintConsole("KB9012 connected")
+                    EnableChipButtons()
+                Else
+                    PrintConsole(Messages.LogMessages.F12myUxahy)
+                End If
+            End If
+
+            If (RadioButton2.Checked) And (ComboBox1.SelectedIndex = 0) Then
+                DetectSpi(&H81)
+            End If
+
+            If ComboBox1.SelectedIndex = 1 Then
+                DetectSpi(&H80)
+            End If
+
+            If (RadioButton11.Checked) And (ComboBox1.SelectedIndex = 2) Then
+                SetISP()
+            End If
+
+            If ComboBox1.SelectedIndex = 3 Then
+                ReadDeviceId()
+            End If
+
+            If ComboBox1.SelectedIndex = 4 Then
+                ReadChipId()
+            End If
+
+            If ComboBox1.SelectedIndex = 5 Then
+                InitializeDevice()
+            End If
+        Else
+            PrintConsole(Messages.LogMessages.eegmcXJgUI)
+        End If
+    End Sub
+
+    ' Reads the JEDEC ID (0x9F) of the SPI flash; its third byte gives the size as a power of two.
+    Private Sub DetectSpi(ByVal speed_spi As Byte)
+        Dim jedec(2) As Byte
+        Dim datareceive(0) As Byte
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write_CMD(&H86, &H1, 0)
+        Timing.HexFileTools.Delay(250)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write_CMD(&H8F, speed_spi, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write_CMD(&H81, &H1, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&H82, {&H9F}, 0, 0)
+        For i As Integer = 0 To 2
+            Core.AppGlobals.SpiTransfer.USB_Setup_Read(&H83, datareceive, 0, 0)
+            jedec(i) = datareceive(0)
+        Next
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write_CMD(&H81, &H2, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write_CMD(&H86, &H0, 0)
+        If (jedec(0) = 0) Or (jedec(0) = &HFF) Or (jedec(2) < 14) Or (jedec(2) > 30) Then
+            SpiSize = 0
+            PrintConsole("SPI flash not found")
+        Else
+            SpiSize = 1 << jedec(2)
+            PrintConsole("SPI flash ID: " & Hex(jedec(0)) & " " & Hex(jedec(1)) & " " & Hex(jedec(2)) & ", " & SpiSize & " bytes")
+            EnableChipButtons()
+        End If
+    End Sub
+
+    Private Sub EnableChipButtons()
+        Button8.Enabled = True
+        Button9.Enabled = True
+        Button10.Enabled = True
+        Button11.Enabled = True
+        Button12.Enabled = True
+    End Sub
+
+    ' Erases the chip of the current mode with the routine that WriteDeviceClick runs for its erase
+    ' step.
+    Private Sub Button9_Click(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button9.Click
+        If usbconnect Then
+            If ((ComboBox1.SelectedIndex = 0) And (RadioButton1.Checked)) Or ((ComboBox1.SelectedIndex = 0) And (RadioButton3.Checked)) Then
+                If connect9012 Then
+                    SweepWriteTest()
+                Else
+                    PrintConsole(Messages.LogMessages.F12myUxahy)
+                End If
+            End If
+
+            If (RadioButton2.Checked) And (ComboBox1.SelectedIndex = 0) Then
+                EraseSpi(&HC7, &H81)
+            End If
+
+            If ComboBox1.SelectedIndex = 1 Then
+                EraseSpi(&HC7, &H80)
+            End If
+
+            If (RadioButton11.Checked) And (ComboBox1.SelectedIndex = 2) Then
+                EraseRTD2120()
+            End If
+
+            If (RadioButton12.Checked) And (ComboBox1.SelectedIndex = 3) Then
+                Erase_MEC1609(&H5F)
+            End If
+
+            If (RadioButton14.Checked) And (ComboBox1.SelectedIndex = 3) Then
+                Erase_MEC1609(&H7F)
+            End If
+
+            If (RadioButton15.Checked) And (ComboBox1.SelectedIndex = 3) Then
+                Erase_MEC1609(&H8F)
+            End If
+
+            If ComboBox1.SelectedIndex = 4 Then
+                If IsIte8580 = True Then
+                    EraseITEint80()
+                Else
+                    EraseITEint()
+                End If
+            End If
+
+            If ComboBox1.SelectedIndex = 5 Then
+                ProgramFirmwareImage()
+            End If
+        Else
+            PrintConsole(Messages.LogMessages.eegmcXJgUI)
+        End If
+    End Sub
+
 
     ''' <summary>
     ''' For each chip family the order is: optional erase (CheckBox1), optional blank check
