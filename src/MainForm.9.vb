@@ -514,6 +514,78 @@ VerifyEnd:
         Write_REG_MEC(16726280, 256)
         Return 0
     End Function
+    Public Function Read_MEC1609(ByVal page As UInt32) As Byte()
+        Dim i As UInt32 = 0
+        Dim dataout As Byte = 0
+        Dim countp As UInt16 = page
+        Dim lg As Byte = 0
+        Dim data() As Byte = New Byte(255) {}
+        ' Read uses mode 261 and the page window of the blank check: start 1 or 4097, 8 extra pages
+        ' at 262145 with CheckBox3. Page i lands at 256 * i, so pages below 16 stay 0 from 4097.
+        Write_REG_MEC(16726280, 261)
+        If (CheckBox6.Checked) Then
+            Write_REG_MEC(16726276, 1)
+        Else
+            dataout = 16
+            Write_REG_MEC(16726276, 4097)
+        End If
+        If (CheckBox3.Checked) Then
+            countp = page + 8
+        End If
+        Dim dataread() As Byte = New Byte(256 * (countp + 1) - 1) {}
+
+        ToolStripProgressBar1.Maximum = countp
+        ToolStripProgressBar1.ForeColor = Color.Green
+        PrintConsole(Messages.LogMessages.OperationStart & Now)
+        For i = dataout To countp
+            Application.DoEvents()
+            Core.AppGlobals.SpiTransfer.USB_Setup_Read(154, data, 0, 0)
+            Array.Copy(data, 0, dataread, 256 * i, 256)
+            ToolStripProgressBar1.Value = i
+            lg = (i / countp) * 100
+            ToolStripStatusLabel1.Text = lg & Resources2.StringTable.GetString(27086)
+            If (CheckBox3.Checked) Then
+                If (i = page) Then
+                    Write_REG_MEC(16726280, 256)
+                    Write_REG_MEC(16726280, 261)
+                    Write_REG_MEC(16726276, 262145)
+                End If
+            End If
+        Next
+        PrintConsole(Messages.LogMessages.ReadEnd & Now)
+        PrintConsole(Messages.LogMessages.ReadDone)
+        Write_REG_MEC(16726280, 256)
+        Return dataread
+    End Function
+    ' Request 152 (0x98), no data: the programmer takes the JTAG TAP to Test-Logic-Reset.
+    Public Sub RESET_Jtag()
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write_CMD(152, 0, 0)
+    End Sub
+    ' Request 153 (0x99), no data: shifts value into the instruction register, nbits in wValue, value in wIndex.
+    Public Sub SIR_TDI(ByVal nbits As Byte, ByVal value As UInt16)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write_CMD(153, nbits, value)
+    End Sub
+    ' Request 156 (0x9C): OUT shifts tdi (4 bytes, LSB first) through the data register, nbits in wValue; IN returns what came out on TDO.
+    Public Function SDR_TDI(ByVal nbits As Byte, ByVal tdi As UInt32) As UInt32
+        Dim tdo() As Byte = New Byte(3) {}
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(156, BitConverter.GetBytes(tdi), nbits, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(156, tdo, nbits, 0)
+        Return BitConverter.ToUInt32(tdo, 0)
+    End Function
+    ' Request 158 (0x9E): OUT the register address (4 bytes, LSB first) with the TDI fill in wValue; IN returns its 4-byte value.
+    Public Function Read_REG_MEC(ByVal addr As UInt32, ByVal fill As UInt16) As UInt32
+        Dim value() As Byte = New Byte(3) {}
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(158, BitConverter.GetBytes(addr), fill, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(158, value, 0, 0)
+        Return BitConverter.ToUInt32(value, 0)
+    End Function
+    ' Request 157 (0x9D): OUT 8 bytes, the register address then the value, each LSB first.
+    Public Sub Write_REG_MEC(ByVal addr As UInt32, ByVal value As UInt32)
+        Dim data() As Byte = New Byte(7) {}
+        BitConverter.GetBytes(addr).CopyTo(data, 0)
+        BitConverter.GetBytes(value).CopyTo(data, 4)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(157, data, 0, 0)
+    End Sub
 
 
 
