@@ -573,4 +573,133 @@ exits:
     End Function
 
 
+    ''' <summary>
+    ''' The 8580 setup of ReadChipId: value 39 gets 1 then &amp;H80, value 4 &amp;HFF, then 7 and 6 as for
+    ''' the other chips.
+    ''' </summary>
+    Private Sub SetupITE8580()
+        Dim data_write1(1 - 1) As Byte
+        data_write1(0) = &H1
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 39, 0)
+        data_write1(0) = &H80
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 39, 0)
+        data_write1(0) = &HFF
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 4, 0)
+        data_write1(0) = &H7F
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 7, 0)
+        data_write1(0) = &HFF
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 6, 0)
+    End Sub
+
+    ''' <summary>
+    ''' ReadITEext after the 8580 setup: one &amp;HB read from address 0, streamed in blocks of 256 bytes.
+    ''' </summary>
+    Public Function ReadITE8580(ByVal size As UInteger) As Byte()
+        Dim dataext(size - 1) As Byte
+        Dim register_mem(&HFF) As Byte
+        Dim data_write1(1 - 1) As Byte
+        Dim count As Byte
+
+        ToolStripProgressBar1.Maximum = 100
+        ToolStripProgressBar1.ForeColor = Color.Green
+        SetupITE8580()
+        data_write1(0) = &HFE
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 5, 0)
+        data_write1(0) = &H0
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 8, 0)
+        data_write1(0) = &HFD
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 5, 0)
+        data_write1(0) = &HB
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 8, 0)
+        ' Three address bytes and the dummy byte of &HB, all 0.
+        data_write1(0) = &H0
+        For i = 1 To 4
+            Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 8, 0)
+        Next
+
+        PrintConsole(Messages.LogMessages.T_TimeStartReadITE & Now())
+        For i As Integer = 0 To size \ 256 - 1
+            Application.DoEvents()
+            Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HA2, register_mem, 0, 0)
+            Array.Copy(register_mem, 0, dataext, i * 256, 256)
+            count = i / (size / 256 - 1) * 100
+            ToolStripProgressBar1.Value = count
+            ToolStripStatusLabel1.Text = count & Messages.LogMessages.T_BytCount
+        Next
+        PrintConsole(Messages.LogMessages.T_TimeEndReadITE & Now())
+        PrintConsole(Messages.LogMessages.T_OpertationOK)
+        data_write1(0) = &HFE
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 5, 0)
+        data_write1(0) = &H0
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 8, 0)
+        Return dataext
+    End Function
+
+    Public Function EraseITEint80()
+        SetupITE8580()
+        Return EraseITEint()
+    End Function
+
+    Public Function BlankCheckITEint80()
+        SetupITE8580()
+        Return BlankCheckITEint()
+    End Function
+
+    Public Function WriteITEint80()
+        SetupITE8580()
+        Return WriteITEint()
+    End Function
+
+    ''' <summary>
+    ''' Reads size bytes with ReadITEext and compares them with dataopen. False at the first difference.
+    ''' </summary>
+    Public Function VerifyITEext(ByVal size As UInteger) As Boolean
+        Return CompareITE(ReadITEext(size))
+    End Function
+
+    Public Function VerifyITE80(ByVal size As UInteger) As Boolean
+        Return CompareITE(ReadITE8580(size))
+    End Function
+
+    Private Function CompareITE(ByVal dataext() As Byte) As Boolean
+        For i = 0 To dataext.Length - 1
+            If dataext(i) <> dataopen(i) Then
+                PrintConsole(Messages.LogMessages.T_LineSTR & (i \ 256) & " ByteTr:" & (i Mod 256))
+                Return False
+            End If
+        Next
+        PrintConsole(Messages.LogMessages.T_OpertationOK)
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Flash command &amp;H06 (write enable) in its own select / deselect frame.
+    ''' </summary>
+    Public Sub WriteEnableITE()
+        Dim valid(1 - 1) As Byte
+        valid(0) = &HFD
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, valid, 5, 0)
+        valid(0) = &H6
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, valid, 8, 0)
+        valid(0) = &HFE
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, valid, 5, 0)
+        valid(0) = &H0
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, valid, 8, 0)
+    End Sub
+
+    ''' <summary>
+    ''' Flash command &amp;H04 (write disable) in its own select / deselect frame.
+    ''' </summary>
+    Public Sub WriteDisableITE()
+        Dim valid(1 - 1) As Byte
+        valid(0) = &HFD
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, valid, 5, 0)
+        valid(0) = &H4
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, valid, 8, 0)
+        valid(0) = &HFE
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, valid, 5, 0)
+        valid(0) = &H0
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, valid, 8, 0)
+    End Sub
+
 End Class
