@@ -269,4 +269,80 @@ Partial Public Class MainForm
 100:
     End Sub
 
+    ''' <summary>
+    ''' KB9012 erase step of Write: &amp;H93 puts &amp;H00 (blank for this chip) into all 1024 blocks of &amp;H80 bytes.
+    ''' </summary>
+    Public Sub SweepWriteTest()
+        Dim ii As Integer
+        Dim proc As Byte
+        Dim databuffer(127) As Byte
+        ToolStripProgressBar1.Maximum = 1023
+        PrintConsole("Erase start: " & Now)
+        For ii = 0 To 1023
+            Application.DoEvents()
+            Core.AppGlobals.SpiTransfer.USB_Setup_Write(&H93, databuffer, ii, 0)
+            ToolStripProgressBar1.Value = ii
+            proc = ii / 1023 * 100
+            ToolStripStatusLabel1.Text = proc & "%"
+        Next
+        PrintConsole("Erase end: " & Now)
+    End Sub
+
+    ''' <summary>
+    ''' KB9012 blank step of Write: the loop of BlankCheckClick; errorrd tells the caller the chip is not blank.
+    ''' </summary>
+    Public Sub CheckErasedMemory()
+        Dim i As Byte
+        Dim ii As Integer
+        Dim proc As Byte
+        Dim databuffer(127) As Byte
+        errorrd = False
+        ToolStripProgressBar1.Maximum = 1023
+        PrintConsole(Messages.LogMessages.StartBlanck & Now)
+        For ii = 0 To 1023
+            Application.DoEvents()
+            Core.AppGlobals.SpiTransfer.USB_Setup_Read(&H91, databuffer, ii, 0)
+            ToolStripProgressBar1.Value = ii
+            proc = ii / 1023 * 100
+            ToolStripStatusLabel1.Text = proc & "%"
+            For i = 0 To 127
+                If databuffer(i) <> 0 Then
+                    PrintConsole(vbTab & "Blank Check ERROR: page - " & ii & " byte - " & i)
+                    errorrd = True
+                    Exit Sub
+                End If
+            Next
+        Next
+        PrintConsole(Messages.LogMessages.BlanckOK & Now)
+        PrintConsole(Messages.LogMessages.SuccsesBlank)
+    End Sub
+
+    ''' <summary>
+    ''' KB9012 verify step of Write: the loop of VerifyClick against dataopen.
+    ''' </summary>
+    Public Sub VerifyAgainstFile()
+        Dim i As Byte
+        Dim ii As Integer
+        Dim proc As Byte
+        Dim databuffer(127) As Byte
+        ToolStripProgressBar1.Maximum = 1023
+        PrintConsole("Verify start: " & Now)
+        For ii = 0 To 1023
+            Application.DoEvents()
+            Core.AppGlobals.SpiTransfer.USB_Setup_Read(&H91, databuffer, ii, 0)
+            ToolStripProgressBar1.Value = ii
+            proc = ii / 1023 * 100
+            ToolStripStatusLabel1.Text = proc & "%"
+            For i = 0 To 127
+                If databuffer(i) <> dataopen(128 * ii + i) Then
+                    PrintConsole(vbTab & "Verify ERROR: page - " & ii & " byte - " & i)
+                    PrintConsole("Try Again!")
+                    Exit Sub
+                End If
+            Next
+        Next
+        PrintConsole("Verify end: " & Now)
+        PrintConsole("Verify successful!")
+    End Sub
+
 End Class
