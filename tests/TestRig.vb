@@ -1,0 +1,42 @@
+Imports System.Windows.Forms
+
+' The tests share one programmer stand-in and one SPI_API instance: they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module TestRig
+
+    ''' <summary>Attaches the programmer stand-in with a chip image of these bytes.</summary>
+    Public Function Attach(image As Byte()) As String
+        Dim path As String = IO.Path.GetTempFileName()
+        File.WriteAllBytes(path, image)
+        Environment.SetEnvironmentVariable("GARRILIN_CHIP", path)
+        Return path
+    End Function
+
+    ''' <summary>
+    ''' The main window, loaded, with the stand-in attached and connected as PollDevice connects it.
+    ''' The unit is unactivated, so usbconnect is set here: tests begin behind the licence gate.
+    ''' </summary>
+    Public Function OpenMainForm(image As Byte()) As garrilin.MainForm
+        Attach(image)
+        Dim form As New garrilin.MainForm
+        Core.AppGlobals.MainForm = form
+        form.Show()
+        Assert.True(Core.AppGlobals.SpiTransfer.Connect())
+        form.usbconnect = True
+        Return form
+    End Function
+
+    Public Function ConsoleText(form As Object) As String
+        Return String.Join(vbLf, CType(form.ConsoleBox, ListBox).Items.Cast(Of Object))
+    End Function
+
+    Public Function Filled(length As Integer, value As Byte) As Byte()
+        Dim bytes(length - 1) As Byte
+        For i As Integer = 0 To length - 1
+            bytes(i) = value
+        Next
+        Return bytes
+    End Function
+
+End Module
