@@ -31,6 +31,9 @@ Partial Public Class ConfigForm
     Friend WithEvents Label35 As System.Windows.Forms.Label
     Friend WithEvents Label34 As System.Windows.Forms.Label
     Friend WithEvents Label33 As System.Windows.Forms.Label
+    Public mbbuff() As Byte
+    Public lenmb As Integer
+    Public path_sys As String
 
     Private Sub OnCloseClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Close()

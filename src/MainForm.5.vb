@@ -13,6 +13,9 @@ Imports Resources2
 Partial Public Class MainForm
     Inherits Form
 
+    ''' <summary>Edit template: a second ConfigForm beside the Add template one (ConfigForm).</summary>
+    Public editmb As New ConfigForm
+
     ''' <summary>
     ''' Only codes 0 to 5 load a string set. Any other value leaves RightToLeft and LogMessages as
     ''' they were, and the controls below are refilled with the strings already loaded.
@@ -95,21 +98,21 @@ Partial Public Class MainForm
         editmb.RadioButton1.Text = LogMessages.BoardRadioButton1Text
         editmb.RadioButton2.Text = LogMessages.BoardRadioButton2Text
         editmb.Text = LogMessages.EditBoardTitleText
-        addmb.GroupBox1.Text = LogMessages.BoardGroupBox1Text
-        addmb.GroupBox2.Text = LogMessages.BoardGroupBox2Text
-        addmb.GroupBox3.Text = LogMessages.BoardGroupBox3Text
-        addmb.GroupBox4.Text = LogMessages.BoardGroupBox4Text
-        addmb.Button1.Text = LogMessages.SaveText
-        addmb.Button2.Text = LogMessages.ExitText
-        addmb.RadioButton1.Text = LogMessages.BoardRadioButton1Text
-        addmb.RadioButton2.Text = LogMessages.BoardRadioButton2Text
+        ConfigForm.GroupBox1.Text = LogMessages.BoardGroupBox1Text
+        ConfigForm.GroupBox2.Text = LogMessages.BoardGroupBox2Text
+        ConfigForm.GroupBox3.Text = LogMessages.BoardGroupBox3Text
+        ConfigForm.GroupBox4.Text = LogMessages.BoardGroupBox4Text
+        ConfigForm.Button1.Text = LogMessages.SaveText
+        ConfigForm.Button2.Text = LogMessages.ExitText
+        ConfigForm.RadioButton1.Text = LogMessages.BoardRadioButton1Text
+        ConfigForm.RadioButton2.Text = LogMessages.BoardRadioButton2Text
         editmb.Text = LogMessages.EditBoardTitleText
-        addmb.Text = LogMessages.AddNewMotherboardText
-        slmb.Text = LogMessages.SelectBoardTitleText
-        slmb.Button2.Text = LogMessages.ExitText
-        slmb.Button1.Text = LogMessages.SelectBoardButton1Text
-        slmb.GroupBox1.Text = LogMessages.SelectBoardGroupBox1Text
-        slmb.GroupBox2.Text = LogMessages.SelectBoardGroupBox2Text
+        ConfigForm.Text = LogMessages.AddNewMotherboardText
+        DeviceWriterForm.Text = LogMessages.SelectBoardTitleText
+        DeviceWriterForm.Button2.Text = LogMessages.ExitText
+        DeviceWriterForm.Button1.Text = LogMessages.SelectBoardButton1Text
+        DeviceWriterForm.GroupBox1.Text = LogMessages.SelectBoardGroupBox1Text
+        DeviceWriterForm.GroupBox2.Text = LogMessages.SelectBoardGroupBox2Text
         testkb.Text = LogMessages.TestKeyboardText
         testkb.Button1.Text = LogMessages.TestKbButton1Text
         testkb.Button2.Text = LogMessages.TestKbButton2Text

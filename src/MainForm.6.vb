@@ -425,7 +425,7 @@ Partial Public Class MainForm
         ' The dialog opens only while a device is connected.
         If usbconnect = True Then
 
-            My.Forms.adddevice.ShowDialog(Me)
+            My.Forms.nuvoton.ShowDialog(Me)
 
         Else
             PrintConsole(LogMessages.DeviceNotConnected)
