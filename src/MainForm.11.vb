@@ -112,7 +112,7 @@ Partial Public Class MainForm
             ReadJedecId()
             ReadJedecId()
 
-            RunPollingLoop()
+            Load_Algorithm()
 
             ' DoEvents lets the console repaint between steps. The buttons above are already
             ' enabled, so their clicks can also run here, partway through the sequence.
@@ -126,7 +126,7 @@ Partial Public Class MainForm
             Application.DoEvents()
             Application.DoEvents()
 
-            WriteConfigBlock()
+            TalkToCPLD()
             Application.DoEvents()
 
             PrintConsole("STATUS " & Hex(ReadStatusByte2()))
@@ -136,6 +136,31 @@ Partial Public Class MainForm
         End If
 
     End Sub
+    ''' <summary>
+    ''' Sends command &amp;H9F through the flash registers (&amp;H16 command, &amp;H1E start with three
+    ''' bytes in) and prints the three ID bytes, which shift into &amp;H1C, &amp;H1B, &amp;H1A in that order.
+    ''' </summary>
+    Private Sub ReadJedecId()
+        Dim recivedData As Byte() = New Byte(44) {}
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, New Byte() {&H0, &HB, &H16, &H0, &HFF, &H0, &H0, &HD, &H9F, &H0, &H0, &H0, &H2, &H9, &H3, &H0, &H0, &H0, _
+                                                                   &H0, &HB, &H1E, &H0, &HFF, &H0, &H0, &HD, &H83, &H0, &H0, &H0, &H2, &H9, &H3, &H0, &H0, &H0, _
+                                                                   &H0, &HB, &H1A, &H0, &HFF, &H0, &H2, &H9, &H9, &H0, &H0, &H0, &H1, &HC, &H9, &H0, &H0, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, recivedData, 0, 0)
+        PrintConsole("JEDEC ID " & Hex(recivedData(43)) & " " & Hex(recivedData(42)) & " " & Hex(recivedData(41)))
+    End Sub
+
+    ''' <summary>
+    ''' The flash status register: command &amp;H05 with one byte in (&amp;H81), read back from &amp;H1A.
+    ''' </summary>
+    Private Function ReadStatusByte2() As Byte
+        Dim recivedData As Byte() = New Byte(44) {}
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, New Byte() {&H0, &HB, &H16, &H0, &HFF, &H0, &H0, &HD, &H5, &H0, &H0, &H0, &H2, &H9, &H3, &H0, &H0, &H0, _
+                                                                   &H0, &HB, &H1E, &H0, &HFF, &H0, &H0, &HD, &H81, &H0, &H0, &H0, &H2, &H9, &H3, &H0, &H0, &H0, _
+                                                                   &H0, &HB, &H1A, &H0, &HFF, &H0, &H2, &H9, &H1, &H0, &H0, &H0, &H1, &HC, &H1, &H0, &H0, &H0}, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, recivedData, 0, 0)
+        Return recivedData(41)
+    End Function
+
     Private Sub ShowNuvotonDialog(sender As System.Object, e As System.EventArgs)
         ' The dialog is modal and owned by this form, so the call returns only after it closes.
         nuvoton.ShowDialog(Me)

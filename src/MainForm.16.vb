@@ -508,7 +508,7 @@ Partial Public Class MainForm
         ToolStripProgressBar1.ForeColor = Color.Green
 
         ' The device must report 17 before anything is written.
-        If ReadStatusByte() <> 17 Then
+        If WaitReady() <> 17 Then
             PrintConsole(Resources2.StringTable.GetString(33206))
             Exit Sub
         End If
@@ -734,5 +734,17 @@ Partial Public Class MainForm
         PrintConsole(Resources2.StringTable.GetString(33244))
 
     End Sub
+
+    ''' <summary>CRC-8 (polynomial &amp;H07, starting from 0) of a page, sent with its commit.</summary>
+    Private Function ComputeCrc8(data As Byte()) As Byte
+        Dim crc As Byte = 0
+        For Each b As Byte In data
+            crc = crc Xor b
+            For bit As Integer = 0 To 7
+                If (crc And &H80) <> 0 Then crc = (crc << 1) Xor &H7 Else crc = crc << 1
+            Next
+        Next
+        Return crc
+    End Function
 
 End Class

@@ -149,7 +149,7 @@ Partial Public Class MainForm
 
             If (ComboBox1.SelectedIndex = 5) And (Not (SpiSize = 0)) Then
                 Me.Text = "ÐžÐ¿ÐµÑ€Ð°Ñ†Ð¸Ñ Ñ Ð¤Ð°Ð¹Ð»Ð¾Ð¼"
-                dataopen = ReadImageBlocks(&H20000)
+                dataopen = dataopentofilee(&H20000)
                 hex_viwer(dataopen, 0, 255)
                 VScrollBar1.Maximum = dataopen.Length / 16 - 7
             End If

@@ -261,7 +261,7 @@ Partial Public Class MainForm
                 End If
             End If
             If ComboBox1.SelectedIndex = 5 Then
-                VerifyAgainstReference(&H20000UI)
+                thisdataiscompare(&H20000UI)
             End If
         Else
             PrintConsole(Messages.LogMessages.PleaseWaiteConnect)

@@ -16,7 +16,7 @@ Partial Public Class nuvoton
         ReDim gg(3)
         ReDim dg(9)
 
-        PollSpiStatus()
+        StressReadFlags(Nothing, Nothing)
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(181, {0, 0, 0, 0}, 0, 0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, gg, 0, 0)
         ' Hex drops leading zeros, so a byte of &H05 prints as "5".
@@ -32,7 +32,7 @@ Partial Public Class nuvoton
 
         ' This pass also clears 181 before writing &HFF to 179, and it ends with &HFF instead of
         ' &H15 then &H9.
-        PollSpiStatus()
+        StressReadFlags(Nothing, Nothing)
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(181, {&H0, &H0, &H0, &H0}, 0, 0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(179, {&HFF}, 0, 0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(181, {&H55, &H55, &H55, &H55}, 0, 0)
@@ -44,6 +44,23 @@ Partial Public Class nuvoton
 
     Private Sub OnStartRequested(e As Object, o As EventArgs) Handles Button38.Click
         RunSpiSequence()
+    End Sub
+
+    Public Sub PrintConsole(ByVal Msg As String)
+        If Me.InvokeRequired Then
+            Dim d As New cbPrintConsole(AddressOf PrintConsole)
+            Me.Invoke(d, New Object() {Msg})
+        Else
+            ConsoleBox.BeginUpdate()
+            ConsoleBox.Items.Add(Msg)
+            If ConsoleBox.Items.Count > 750 Then
+                For i As Integer = 0 To 249
+                    ConsoleBox.Items.RemoveAt(0)
+                Next
+            End If
+            ConsoleBox.SelectedIndex = (ConsoleBox.Items.Count - 1)
+            ConsoleBox.EndUpdate()
+        End If
     End Sub
 
     Public Delegate Sub cbPrintConsole(msg As String)
