@@ -239,11 +239,30 @@ Partial Public Class ConfigForm
 
     End Sub
 
-    Private Sub OnResetClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Friend Sub OnResetClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Me.TextBox1.Text = ""
         ' lenmb is the base offset for every field in the record, so resetting it to 0 moves where
         ' the next save writes them.
         [lenmb] = 0
         Me.RadioButton1.Checked = True
+    End Sub
+
+    ''' <summary>
+    ''' Edit: loads a template file into the controls, the reverse of OnSaveClicked, so that Save
+    ''' writes it back to the same file in files\.
+    ''' </summary>
+    Public Sub LoadTemplate(ByVal file As String)
+        Core.AppGlobals.GetFileApi().readfilebin(file, mbbuff)
+        path_sys = "\files\" & System.IO.Path.GetFileName(file)
+        Me.TextBox1.Text = ""
+        For i As Integer = 1 To 50
+            If mbbuff(lenmb + i) <> 0 Then Me.TextBox1.Text &= Chr(mbbuff(lenmb + i))
+        Next
+        ' ComboBox1 to ComboBox33 hold bytes lenmb + 51 to lenmb + 83.
+        For i As Integer = 1 To 33
+            CType(Me.Controls.Find("ComboBox" & i, True)(0), ComboBox).SelectedIndex = mbbuff(lenmb + 50 + i)
+        Next
+        If mbbuff(lenmb + 84) = 1 Then RadioButton1.Checked = True Else RadioButton2.Checked = True
+        If mbbuff(lenmb + 85) = 1 Then RadioButton4.Checked = True Else RadioButton3.Checked = True
     End Sub
 End Class

@@ -8,7 +8,7 @@ Public Class DeviceWriterForm
     Public filepath() As String
     ''' <summary>
     ''' Builds one list entry per application file: the name from bytes 1 to 50 with zero bytes
-    ''' dropped, followed by the file index.
+    ''' shown as spaces, so it is always 50 characters, followed by the file index.
     ''' </summary>
     Private Sub DeviceWriterForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim j As UInt16 = 0
@@ -23,7 +23,7 @@ Public Class DeviceWriterForm
             AppGlobals.GetFileApi().readfilebin(filepath(j), mbbuffer)
             For innslmb = 1 To 50
                 If (mbbuffer(innslmb) = 0) Then
-                    slmb = slmb & ""
+                    slmb = slmb & " "
                 Else
                     slmb = slmb & Chr(mbbuffer(innslmb))
                 End If

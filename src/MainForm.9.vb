@@ -9,7 +9,7 @@ Partial Public Class MainForm
 
     Public fileserver() As String
     Public oldbase() As Byte
-    Public newbase() As Byte
+    Public newbase(120) As Byte
     Private Sub SpiReadStatus_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
         Dim rtw(0) As Byte
 
@@ -90,6 +90,45 @@ Partial Public Class MainForm
         Else
             PrintConsole(Messages.LogMessages.DeviceNotConnected)
         End If
+    End Sub
+
+    Private Sub AddNewMotherBoardToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddNewMotherBoardToolStripMenuItem.Click
+        ' Each new template gets a file of its own in files\, where Select template lists it.
+        System.IO.Directory.CreateDirectory(Application.StartupPath & "\files\")
+        ConfigForm.path_sys = "\files\" & Timing.HexFileTools.GenerateRandomLetters(15) & ".dat"
+        ConfigForm.OnResetClicked(sender, e)
+        ConfigForm.ShowDialog(Me)
+    End Sub
+
+    Private Sub EditTheMotherboardToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditTheMotherboardToolStripMenuItem.Click
+        OpenFileDialog1.InitialDirectory = Application.StartupPath & "\files\"
+        OpenFileDialog1.FileName = ""
+        OpenFileDialog1.Filter = "(*.*)|*.*"
+        If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            editmb.LoadTemplate(OpenFileDialog1.FileName)
+            editmb.ShowDialog(Me)
+        End If
+    End Sub
+
+    Private Sub SelectMotherBoardToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectMotherBoardToolStripMenuItem.Click
+        If (usbconnect) Then
+            DeviceWriterForm.ShowDialog(Me)
+        Else
+            PrintConsole(Messages.LogMessages.DeviceNotConnected)
+        End If
+    End Sub
+
+    Private Sub TestKeyboardToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestKeyboardToolStripMenuItem.Click
+        If (usbconnect) Then
+            testkb.ShowDialog(Me)
+        Else
+            PrintConsole(Messages.LogMessages.DeviceNotConnected)
+        End If
+    End Sub
+
+    Private Sub NewDatabaseBetaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewDatabaseBetaToolStripMenuItem.Click
+        ' The oldbase field of this form hides the oldbase form's default instance.
+        My.Forms.oldbase.ShowDialog(Me)
     End Sub
 
     Private Sub OnNoOpClick(ByVal sender As System.Object, ByVal e As System.EventArgs)

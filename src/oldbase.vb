@@ -10,8 +10,8 @@ Public Class oldbase
     Public newbase(120) As Byte
 
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
-        If Not (System.IO.Directory.Exists(Application.StartupPath & "\bank\")) Then
-            System.IO.Directory.CreateDirectory(Application.StartupPath & "\bank\")
+        If Not (System.IO.Directory.Exists(Application.StartupPath & "\files\")) Then
+            System.IO.Directory.CreateDirectory(Application.StartupPath & "\files\")
         End If
 
         Dim filebin As String = ""
@@ -36,12 +36,12 @@ Public Class oldbase
         For index2 As Integer = 0 To bank - 1
             i = index2 * 101
             For index As Integer = 0 To 99
-                ' The first byte of each record is skipped; record 2 copies FileBytes(203) to
-                ' FileBytes(302).
-                newbase(index) = FileBytes(index + 1 + i)
+                ' Record bytes keep their places, as in ConvertOldDatabase: the name stays at 1 to 50
+                ' and the key codes at 51 on, where Select template reads them.
+                newbase(index) = FileBytes(index + i)
             Next
             ' Random names mean each save adds new files rather than overwriting earlier ones.
-            filename = Application.StartupPath & "\bank\" & Timing.HexFileTools.GenerateRandomLetters(15) & ".dat"
+            filename = Application.StartupPath & "\files\" & Timing.HexFileTools.GenerateRandomLetters(15) & ".dat"
 
             Dim stream As FileStream = New FileStream(filename, FileMode.Create)
             Dim writer As BinaryWriter = New BinaryWriter(stream)
@@ -51,7 +51,7 @@ Public Class oldbase
             stream.Close()
         Next
 
-        MsgBox("Файл cyc.dat успешно сохранен в " & Application.StartupPath & "\bank\")
+        MsgBox("Файл cyc.dat успешно сохранен в " & Application.StartupPath & "\files\")
 
 
     End Sub
