@@ -98,7 +98,7 @@ Partial Public Class MainForm
         file_open = False
         PrintConsole(Messages.LogMessages.msg19 & "GARRILIN v" & String.Format(My.Application.Info.Version.ToString) & Messages.LogMessages.msg20)
         PrintConsole(Messages.LogMessages.msg21 & Platform)
-        PrintConsole(CStr(My.Computer.Registry.GetValue(sys_path_HKLM, "ProductName", Nothing)))
+        PrintConsole(CStr(My.Computer.Registry.GetValue(sys_path_HKLM, "ProductName", "")))
 
         PrintConsole(Messages.LogMessages.msg22)
 

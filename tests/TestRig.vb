@@ -5,6 +5,12 @@ Imports System.Windows.Forms
 
 Public Module TestRig
 
+    ' The program looks for LibUsbDotNet.dll beside its start-up path, which here is the test host's.
+    Sub New()
+        Dim library As String = Path.Combine(Application.StartupPath, "LibUsbDotNet.dll")
+        If Not File.Exists(library) Then File.Copy(GetType(LibUsbDotNet.UsbDevice).Assembly.Location, library)
+    End Sub
+
     ''' <summary>Attaches the programmer stand-in with a chip image of these bytes.</summary>
     Public Function Attach(image As Byte()) As String
         Dim path As String = IO.Path.GetTempFileName()
@@ -27,8 +33,8 @@ Public Module TestRig
         Return form
     End Function
 
-    Public Function ConsoleText(form As Object) As String
-        Return String.Join(vbLf, CType(form.ConsoleBox, ListBox).Items.Cast(Of Object))
+    Public Function ConsoleText(console As ListBox) As String
+        Return String.Join(vbLf, console.Items.Cast(Of Object))
     End Function
 
     Public Function Filled(length As Integer, value As Byte) As Byte()
