@@ -11,7 +11,7 @@ Public Class DeviceWriterForm
     ''' shown as spaces, so it is always 50 characters, followed by the file index.
     ''' </summary>
     Private Sub DeviceWriterForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim j As UInt16 = 0
+        Dim j As Integer = 0
         Dim slmb As String = ""
         Dim innslmb As Byte = 0
 
@@ -38,8 +38,8 @@ Public Class DeviceWriterForm
         ' instead of relying on SelectedIndex.
         Me.ListBox1.Sorted = True
         ' Selecting the first entry raises SelectedIndexChanged, which fills the power and brake
-        ' boxes.
-        Me.ListBox1.SelectedIndex = 0
+        ' boxes. An empty folder leaves the list empty.
+        If Me.ListBox1.Items.Count > 0 Then Me.ListBox1.SelectedIndex = 0
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click

@@ -112,6 +112,7 @@ Partial Public Class MainForm
 
     Private Sub SelectMotherBoardToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectMotherBoardToolStripMenuItem.Click
         If (usbconnect) Then
+            System.IO.Directory.CreateDirectory(Application.StartupPath & "\files\")
             DeviceWriterForm.ShowDialog(Me)
         Else
             PrintConsole(Messages.LogMessages.DeviceNotConnected)
