@@ -21,18 +21,18 @@ Public Class Mec1609Tests
     <Fact>
     Public Sub DetectFindsUnlockedChip()
         Dim form = Detected(Chip())
-        Assert.Contains("31604" & "1609047", ConsoleText(form))
-        Assert.Contains("31796", ConsoleText(form))
+        Assert.Contains("31604" & "1609047", ConsoleText(form.ConsoleBox))
+        Assert.Contains("31796", ConsoleText(form.ConsoleBox))
         Assert.True(form.Button8.Enabled And form.CheckBox6.Checked And form.CheckBox3.Checked)
     End Sub
 
     <Fact>
     Public Sub StatusShowsLockOfLockedChip()
         Dim form = Detected(Chip(), 8)
-        Assert.Contains("31736", ConsoleText(form))
+        Assert.Contains("31736", ConsoleText(form.ConsoleBox))
         Assert.False(form.CheckBox6.Enabled Or form.CheckBox3.Enabled)
         form.Button15.PerformClick()
-        Assert.EndsWith(vbLf & "8", ConsoleText(form))
+        Assert.EndsWith(vbLf & "8", ConsoleText(form.ConsoleBox))
     End Sub
 
     <Fact>
@@ -47,10 +47,10 @@ Public Class Mec1609Tests
     Public Sub BlankCheckFailsUntilErased()
         Dim form = Detected(Chip())
         form.Button10.PerformClick()
-        Assert.Contains("32012", ConsoleText(form))
+        Assert.Contains("32012", ConsoleText(form.ConsoleBox))
         form.Button9.PerformClick()
         form.Button10.PerformClick()
-        Assert.Contains("32184", ConsoleText(form))
+        Assert.Contains("32184", ConsoleText(form.ConsoleBox))
     End Sub
 
     <Fact>
@@ -59,11 +59,11 @@ Public Class Mec1609Tests
         form.dataopen = Chip().Take(&H2800).ToArray()
         form.Write_MEC1609(&H1F)
         form.Verify_MEC1609(&H1F)
-        Assert.Contains("28130", ConsoleText(form))
-        Assert.Contains("28832", ConsoleText(form))
+        Assert.Contains("28130", ConsoleText(form.ConsoleBox))
+        Assert.Contains("28832", ConsoleText(form.ConsoleBox))
         form.dataopen(&H2700) = form.dataopen(&H2700) Xor 1
         form.Verify_MEC1609(&H1F)
-        Assert.Contains("28722" & 39 & "28668" & 0, ConsoleText(form))
+        Assert.Contains("28722" & 39 & "28668" & 0, ConsoleText(form.ConsoleBox))
     End Sub
 
     <Fact>
@@ -71,7 +71,7 @@ Public Class Mec1609Tests
         Dim form = Detected(Chip())
         form.dataopen = Filled(&H2800, &HFF)
         form.Write_MEC1609(&H1F)
-        Assert.Contains("31936", ConsoleText(form))
+        Assert.Contains("31936", ConsoleText(form.ConsoleBox))
     End Sub
 
 End Class
