@@ -443,6 +443,22 @@ Partial Public Class MainForm
         End If
     End Sub
 
+    Private Sub ShowLockDialog(ByVal e As Object, ByVal o As EventArgs) Handles Button37.Click
+        If usbconnect = True Then
+            My.Forms.StatusRegisterForm.ShowDialog(Me)
+        Else
+            PrintConsole(LogMessages.DeviceNotConnected)
+        End If
+    End Sub
+
+    Private Sub ShowMfrc522Dialog(ByVal e As Object, ByVal o As EventArgs) Handles MFRC522ToolStripMenuItem.Click
+        If usbconnect = True Then
+            My.Forms.MFRC522.ShowDialog(Me)
+        Else
+            PrintConsole(LogMessages.DeviceNotConnected)
+        End If
+    End Sub
+
     ''' <summary>
     ''' SizeSpi is expected to be a whole multiple of 16384. Example: 4194304 bytes gives 256
     ''' blocks, and the progress maximum is 255.
