@@ -17,6 +17,10 @@ Public Class SpiFlashTests
         Return form
     End Function
 
+    Private Shared Function Text(form As garrilin.MainForm) As String
+        Return String.Join(vbLf, form.ConsoleBox.Items.Cast(Of Object))
+    End Function
+
     Private Shared Function LastLine(form As garrilin.MainForm) As String
         Return form.ConsoleBox.Items(form.ConsoleBox.Items.Count - 1).ToString()
     End Function
@@ -46,7 +50,7 @@ Public Class SpiFlashTests
     Public Sub DetectsAndReadsTheChip()
         Dim image = Chip(1)
         Dim form = Detected(image, 1)
-        Assert.Contains("SPI flash ID: EF 40 10, 65536 bytes", ConsoleText(form))
+        Assert.Contains("SPI flash ID: EF 40 10, 65536 bytes", Text(form))
         Assert.True(form.Button8.Enabled And form.Button12.Enabled)
         form.Button8.PerformClick()
         Assert.Equal(image, form.dataopen)
@@ -59,7 +63,7 @@ Public Class SpiFlashTests
         form.Button10.PerformClick()
         Assert.Equal(Messages.LogMessages.ChipNotBlank, LastLine(form))
         form.Button9.PerformClick()
-        Assert.Contains("erase complate", ConsoleText(form))
+        Assert.Contains("erase complate", Text(form))
         form.Button10.PerformClick()
         Assert.Equal(Messages.LogMessages.ChipBlank, LastLine(form))
     End Sub
@@ -99,6 +103,7 @@ Public Class SpiFlashTests
     Public Sub Mfrc522ReadsItsRegisters()
         Dim form = Detected(Chip(6), 1)
         Dim version As String = "", status As String = ""
+        form.MFRC522ToolStripMenuItem.Enabled = True
         InDialog(Of garrilin.MFRC522)(AddressOf form.MFRC522ToolStripMenuItem.PerformClick,
                                       Sub(reader)
                                           reader.Button1.PerformClick()
