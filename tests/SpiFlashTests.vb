@@ -17,10 +17,6 @@ Public Class SpiFlashTests
         Return form
     End Function
 
-    Private Shared Function Text(form As garrilin.MainForm) As String
-        Return String.Join(vbLf, form.ConsoleBox.Items.Cast(Of Object))
-    End Function
-
     Private Shared Function LastLine(form As garrilin.MainForm) As String
         Return form.ConsoleBox.Items(form.ConsoleBox.Items.Count - 1).ToString()
     End Function
@@ -50,7 +46,7 @@ Public Class SpiFlashTests
     Public Sub DetectsAndReadsTheChip()
         Dim image = Chip(1)
         Dim form = Detected(image, 1)
-        Assert.Contains("SPI flash ID: EF 40 10, 65536 bytes", Text(form))
+        Assert.Contains("SPI flash ID: EF 40 10, 65536 bytes", ConsoleText(form.ConsoleBox))
         Assert.True(form.Button8.Enabled And form.Button12.Enabled)
         form.Button8.PerformClick()
         Assert.Equal(image, form.dataopen)
@@ -63,7 +59,7 @@ Public Class SpiFlashTests
         form.Button10.PerformClick()
         Assert.Equal(Messages.LogMessages.ChipNotBlank, LastLine(form))
         form.Button9.PerformClick()
-        Assert.Contains("erase complate", Text(form))
+        Assert.Contains("erase complate", ConsoleText(form.ConsoleBox))
         form.Button10.PerformClick()
         Assert.Equal(Messages.LogMessages.ChipBlank, LastLine(form))
     End Sub
