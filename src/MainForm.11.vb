@@ -107,6 +107,8 @@ Partial Public Class MainForm
             Button10.Enabled = False
             Button11.Enabled = True
             Button12.Enabled = False
+            ' The Read button reads this 128 KiB target only once a size is set.
+            SpiSize = &H20000
 
             ReadJedecId()
             ReadJedecId()
@@ -161,7 +163,7 @@ Partial Public Class MainForm
         Return recivedData(41)
     End Function
 
-    Private Sub ShowNuvotonDialog(sender As System.Object, e As System.EventArgs)
+    Private Sub ShowNuvotonDialog(sender As System.Object, e As System.EventArgs) Handles ActivationNuvotonToolStripMenuItem.Click
         ' The dialog is modal and owned by this form, so the call returns only after it closes.
         nuvoton.ShowDialog(Me)
     End Sub

@@ -35,7 +35,7 @@ Partial Public Class MainForm
         Dim Command_26(269) As Byte
         Dim Command_27(269) As Byte
         Dim Command_28(269) As Byte
-        Dim Command_29(268) As Byte
+        Dim Command_29(269) As Byte
         Dim Command_2A(269) As Byte
         Dim Command_0B(269) As Byte
         Dim Command_2C(269) As Byte
@@ -3889,6 +3889,10 @@ Partial Public Class MainForm
         Command_29(266) = &H0
         Command_29(267) = &H0
         Command_29(268) = &H0
+        ' Record 0 above lacks the control byte 00 of its 0D record at index 6: the bytes from there
+        ' move up one to make room for it, so every record sits on its 18-byte boundary.
+        Array.Copy(Command_29, 6, Command_29, 7, 263)
+        Command_29(6) = &H0
 
         ' Command_2A holds counters 0x348 through 0x380.
         Command_2A(0) = &H0

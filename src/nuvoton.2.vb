@@ -91,7 +91,7 @@ Partial Public Class nuvoton
     ''' argument alternates 64 and 66 eight times, then ends 0, 2, 0; keep that sequence and its
     ''' order intact.
     ''' </summary>
-    Private Sub StressReadFlags(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button11.Click
+    Private Sub StressReadFlags(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button11.Click, Button15.Click, Button30.Click
         Dim data(0) As Byte
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB4, data, 64, 0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB4, data, 66, 0)
@@ -114,7 +114,7 @@ Partial Public Class nuvoton
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB4, data, 0, 0)
 
     End Sub
-    Private Sub OnRegisterGroup7Click(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button12.Click
+    Private Sub OnRegisterGroup7Click(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button12.Click, Button37.Click
         ' This group uses request &HB5 with a 4-byte payload and reads back 4 bytes, not the &HB1
         ' six-byte form.
         Dim data(3) As Byte

@@ -5,18 +5,18 @@ Imports LibUsbDotNet
 Partial Public Class nuvoton
     Inherits System.Windows.Forms.Form
 
-    Private Sub OnWriteConfigClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnWriteConfigClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button32.Click
         Dim datarecv(9) As Byte
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, {&HD, &H0, &H4, &H0, &H0}, 0, 0)
     End Sub
 
 
-    Private Sub OnWriteCommand9Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnWriteCommand9Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button33.Click
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, {&H9, &H3, &H0, &H0, &H0}, 0, 0)
     End Sub
 
 
-    Private Sub OnReadBlockOneClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnReadBlockOneClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button34.Click
 
         Dim datarecv(9) As Byte
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, {&H3, &H11, &H0, &H0, &H0}, 0, 0)
@@ -27,7 +27,7 @@ Partial Public Class nuvoton
 
     End Sub
 
-    Private Sub OnReadBlockTwoClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnReadBlockTwoClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button35.Click
 
         Dim datarecv(9) As Byte
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, {&H9, &H49, &H6, &H0, &H0}, 2, 0)
@@ -35,7 +35,7 @@ Partial Public Class nuvoton
         Label13.Text = Hex(datarecv(5)) + ":" + Hex(datarecv(6)) + ":" + Hex(datarecv(7)) + ":" + Hex(datarecv(8)) + ":" + Hex(datarecv(9))
     End Sub
 
-    Private Sub OnReadBlockThreeClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnReadBlockThreeClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button18.Click
 
         Dim datarecv(9) As Byte
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, {&HB, &H0, &H0, &H0, &H0}, 0, 0)
@@ -44,7 +44,7 @@ Partial Public Class nuvoton
 
     End Sub
 
-    Private Sub OnReadBlockFourClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnReadBlockFourClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button36.Click
 
         Dim datarecv(9) As Byte
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, {&HC, &H49, &H6, &H0, &H0}, 1, 0)
@@ -56,7 +56,7 @@ Partial Public Class nuvoton
     ''' Sends a 270-byte frame and then a 126-byte frame on &amp;HB1, both padded with the same
     ''' 6-byte record, and only then reads 105 bytes on &amp;HB2.
     ''' </summary>
-    Private Sub WriteBootTable()
+    Private Sub WriteBootTable() Handles Button29.Click
         ' VB array bounds are inclusive, so (269) gives 270 bytes, (125) gives 126 and (104) gives
         ' 105.
         Dim datarecv(104), data2(269), data3(125) As Byte
@@ -94,7 +94,7 @@ Partial Public Class nuvoton
     ''' Same two-frame layout as WriteTestPattern's boot table counterpart, but with an 18-byte
     ''' fixed lead, and no reply is read.
     ''' </summary>
-    Private Sub WriteTestPattern()
+    Private Sub WriteTestPattern() Handles Button28.Click
         Dim data(269), data2(125) As Byte
         data(0) = 0 : data(1) = 11 : data(2) = 0 : data(3) = 8 : data(4) = &H1 : data(5) = &H0 : data(6) = &H0 : data(7) = &HD : data(8) = &H55 : data(9) = &H55 : data(10) = &H55 : data(11) = &H55 : data(12) = &H2 : data(13) = &H9 : data(14) = &HEB : data(15) = &H7 : data(16) = &H0 : data(17) = &H0
         ' 42 records from 18 to 264 fill indexes 18 to 269.
