@@ -1,7 +1,8 @@
 Imports System.Reflection
 Imports LibUsbDotNet.StandIn
 
-' Mode 5 is licensed per unit and the stand-in is refused, so these call the routines its buttons call.
+' Mode 5 is licensed per unit and the stand-in is refused: Detect's handler is called behind that gate,
+' then the buttons it enables are clicked (Verify, which it leaves disabled, through its handler).
 Public Class OpStreamTests
 
     Private Shared Function Chip(seed As Integer, Optional length As Integer = &H20000) As Byte()
