@@ -15,10 +15,6 @@ Public Class OpStreamTests
         Return form.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(form, args)
     End Function
 
-    Private Shared Function Console(form As garrilin.MainForm) As String
-        Return String.Join(vbLf, form.ConsoleBox.Items.Cast(Of Object))
-    End Function
-
     ''' <summary>Main window in mode 5, which the licence refuses, after Detect run behind that gate.</summary>
     Private Shared Function Detected(image As Byte()) As garrilin.MainForm
         Dim form = OpenMainForm(image)
@@ -32,7 +28,7 @@ Public Class OpStreamTests
     Public Sub DetectsAndReadsTheTarget()
         Dim image = Chip(1)
         Dim form = Detected(image)
-        Dim text = Console(form)
+        Dim text = ConsoleText(form.ConsoleBox)
         Assert.Contains("ESPI ENABLE. ID=1F00 device code: 0", text)
         Assert.Contains("JEDEC ID 0 0 11", text)
         Assert.Contains("STATUS 94", text)
@@ -44,18 +40,18 @@ Public Class OpStreamTests
     Public Sub ErasesWritesAndVerifies()
         Dim form = Detected(Chip(3))
         form.Button9.PerformClick()
-        Assert.Contains("-----End Erase all---", Console(form))
+        Assert.Contains("-----End Erase all---", ConsoleText(form.ConsoleBox))
         Assert.Equal(Filled(&H20000, &HFF), Programmer.Attached().Memory)
 
         form.dataopen = Chip(4)
         form.Button11.PerformClick()
-        Assert.Contains(Resources2.StringTable.GetString(28094), Console(form))
+        Assert.Contains(Resources2.StringTable.GetString(28094), ConsoleText(form.ConsoleBox))
         Assert.Equal(form.dataopen, Programmer.Attached().Memory)
         Run(form, "VerifyClick", form, EventArgs.Empty)
-        Assert.DoesNotContain("file not corret", Console(form))
+        Assert.DoesNotContain("file not corret", ConsoleText(form.ConsoleBox))
         form.dataopen(70000) = form.dataopen(70000) Xor CByte(1)
         Run(form, "VerifyClick", form, EventArgs.Empty)
-        Assert.Contains("error in 273 on 112 -- 11170", Console(form))
+        Assert.Contains("error in 273 on 112 -- 11170", ConsoleText(form.ConsoleBox))
     End Sub
 
     <Fact>
@@ -65,7 +61,7 @@ Public Class OpStreamTests
         form.dataopen = Chip(6)
         form.CheckBox1.Checked = False
         form.Button11.PerformClick()
-        Assert.Contains(Resources2.StringTable.GetString(33206), Console(form))
+        Assert.Contains(Resources2.StringTable.GetString(33206), ConsoleText(form.ConsoleBox))
         Assert.Equal(image, Programmer.Attached().Memory)
     End Sub
 
