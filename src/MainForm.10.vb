@@ -185,6 +185,8 @@ Partial Public Class MainForm
             Button10.Enabled = True
             Button11.Enabled = True
             Button12.Enabled = True
+            ' The Read button reads this 128 KiB chip only once a size is set.
+            SpiSize = &H20000
 
             data_write1(0) = &H7F
             Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 7, 0)
@@ -280,6 +282,8 @@ Partial Public Class MainForm
             Button10.Enabled = True
             Button11.Enabled = True
             Button12.Enabled = True
+            ' The Read button reads this 128 KiB chip only once a size is set.
+            SpiSize = &H20000
 
         Else
             PrintConsole("Processor not ID")

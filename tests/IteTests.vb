@@ -19,10 +19,14 @@ Public Class IteTests
         form.Close()
     End Sub
 
+    ' Mode 4 stays refused for this unit; the Read button runs behind that gate once Detect has run.
     <Fact>
-    Public Sub ReadsTheWhole128KiB()
+    Public Sub ReadButtonReadsTheWhole128KiB()
         Dim form = OpenMainForm(Pattern())
-        Assert.Equal(Pattern(), form.ReadITEext(&H20000UI))
+        form.ComboBox1.SelectedIndex = 4
+        form.ReadChipId()
+        form.Button8.PerformClick()
+        Assert.Equal(Pattern(), form.dataopen)
         form.Close()
     End Sub
 

@@ -13,7 +13,7 @@ Namespace Global.LibUsbDotNet.StandIn
 
     Partial Public Class Programmer
         ''' <summary>Flash status registers 1-3 (register 1: bit 1 write enable, bits 2-4 block protect).</summary>
-        Private ReadOnly flashStatus As Byte() = {0, 0, 0}
+        Private ReadOnly statusRegisters As Byte() = {0, 0, 0}
         ''' <summary>MFRC522 registers 0x00-0x3F.</summary>
         Private ReadOnly readerRegisters(63) As Byte
         Private ReadOnly spiFrame As New List(Of Byte)
@@ -92,11 +92,11 @@ Namespace Global.LibUsbDotNet.StandIn
                     If spiFrame.Count < 4 OrElse Memory.Length = 0 Then Return &HFF
                     Return Memory((SpiAddress(spiFrame) + k) Mod Memory.Length)
                 Case &H5
-                    Return flashStatus(0)
+                    Return statusRegisters(0)
                 Case &H35
-                    Return flashStatus(1)
+                    Return statusRegisters(1)
                 Case &H15
-                    Return flashStatus(2)
+                    Return statusRegisters(2)
                 Case Else
                     If (spiFrame(0) And &H81) = &H80 Then Return readerRegisters((spiFrame(0) >> 1) And &H3F)
             End Select
@@ -107,10 +107,10 @@ Namespace Global.LibUsbDotNet.StandIn
         Private Sub SpiExecute(frame As IList(Of Byte))
             If frame.Count = 0 Then Return
             Dim op As Byte = frame(0)
-            Dim enabled As Boolean = (flashStatus(0) And 2) <> 0
+            Dim enabled As Boolean = (statusRegisters(0) And 2) <> 0
             Select Case op
                 Case &H6
-                    flashStatus(0) = flashStatus(0) Or CByte(2)
+                    statusRegisters(0) = statusRegisters(0) Or CByte(2)
                     Return
                 Case &H50
                     statusWriteEnabled = True
@@ -118,7 +118,7 @@ Namespace Global.LibUsbDotNet.StandIn
                 Case &H1, &H31, &H11
                     If frame.Count < 2 OrElse Not (enabled OrElse statusWriteEnabled) Then Return
                     Dim reg As Integer = Array.IndexOf(New Byte() {&H1, &H31, &H11}, op)
-                    flashStatus(reg) = If(reg = 0, frame(1) And CByte(&HFC), frame(1))
+                    statusRegisters(reg) = If(reg = 0, frame(1) And CByte(&HFC), frame(1))
                 Case &H2
                     If Not enabled OrElse Memory.Length = 0 Then Return
                     Dim address As Integer = SpiAddress(frame)
@@ -128,12 +128,12 @@ Namespace Global.LibUsbDotNet.StandIn
                     Next
                 Case &HC7, &H60
                     If Not enabled Then Return
-                    If (flashStatus(0) And &H1C) = 0 Then Memory = Erased(Memory.Length)
+                    If (statusRegisters(0) And &H1C) = 0 Then Memory = Erased(Memory.Length)
                 Case Else
                     If (op And &H81) = 0 AndAlso frame.Count > 1 Then readerRegisters(op >> 1) = frame(1)
                     Return
             End Select
-            flashStatus(0) = flashStatus(0) And CByte(&HFC)
+            statusRegisters(0) = statusRegisters(0) And CByte(&HFC)
             statusWriteEnabled = False
         End Sub
     End Class
