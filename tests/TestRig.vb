@@ -27,7 +27,7 @@ Public Module TestRig
         Return form
     End Function
 
-    Public Function ConsoleText(form As Object) As String
+    Public Function ConsoleText(form As garrilin.MainForm) As String
         Return String.Join(vbLf, CType(form.ConsoleBox, ListBox).Items.Cast(Of Object))
     End Function
 
