@@ -29,7 +29,7 @@ Public Class Kb9012Tests
     Public Sub DetectsAndReadsTheChip()
         Dim image = Chip(1)
         Dim form = Detected(image)
-        Assert.Contains("KB9012 connected", ConsoleText(form))
+        Assert.Contains("KB9012 connected", ConsoleText(form.ConsoleBox))
         form.Button8.PerformClick()
         Assert.Equal(image, form.dataopen)
         Assert.StartsWith("00000000: " & Hex(image(0)).PadLeft(2, "0"c) & " " & Hex(image(1)).PadLeft(2, "0"c), form.RichTextBox1.Text)
@@ -54,7 +54,7 @@ Public Class Kb9012Tests
         Assert.Equal("Open Bin file", LastLine(form))
         OpenFile(form, Chip(3))
         form.Button11.PerformClick()
-        Assert.Contains(Messages.LogMessages.SuccsesBlank, ConsoleText(form))
+        Assert.Contains(Messages.LogMessages.SuccsesBlank, ConsoleText(form.ConsoleBox))
         Assert.Equal("Verify successful!", LastLine(form))
     End Sub
 
@@ -67,7 +67,7 @@ Public Class Kb9012Tests
         Assert.Equal("Verify successful!", LastLine(form))
         form.dataopen(128 * 3 + 5) = form.dataopen(128 * 3 + 5) Xor CByte(1)
         form.Button12.PerformClick()
-        Assert.Contains(vbTab & "Verify ERROR: page - 3 byte - 5", ConsoleText(form))
+        Assert.Contains(vbTab & "Verify ERROR: page - 3 byte - 5", ConsoleText(form.ConsoleBox))
     End Sub
 
     <Fact>
