@@ -27,8 +27,8 @@ Public Module TestRig
         Return form
     End Function
 
-    Public Function ConsoleText(form As Object) As String
-        Return String.Join(vbLf, CType(form.ConsoleBox, ListBox).Items.Cast(Of Object))
+    Public Function ConsoleText(form As garrilin.MainForm) As String
+        Return String.Join(vbLf, form.ConsoleBox.Items.Cast(Of Object))
     End Function
 
     Public Function Filled(length As Integer, value As Byte) As Byte()
