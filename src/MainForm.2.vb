@@ -144,6 +144,10 @@ Partial Public Class MainForm
         Me.Close()
     End Sub
 
+    Private Sub AboutClick(sender As Object, e As EventArgs) Handles AboutToolStripMenuItem.Click
+        My.Forms.AboutBox1.ShowDialog(Me)
+    End Sub
+
     Sub OpenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OpenToolStripMenuItem.Click
         Dim leninhex As Integer = 0
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
