@@ -21,7 +21,7 @@ Public Class Rtd2120Tests
     <Fact>
     Public Sub DetectEntersIspAndReadGetsTheImage()
         Dim form = Detect(Image())
-        Assert.Contains("done isp mode 2120", ConsoleText(form))
+        Assert.Contains("done isp mode 2120", ConsoleText(form.ConsoleBox))
         form.Button8.PerformClick()
         Assert.Equal(Image(), form.dataopen)
         form.Close()
@@ -30,7 +30,7 @@ Public Class Rtd2120Tests
     <Fact>
     Public Sub DetectWithoutAnAnswerAsksToUnplug()
         Dim form = Detect(New Byte(99) {})
-        Assert.Contains("please disconect cable usb in board", ConsoleText(form))
+        Assert.Contains("please disconect cable usb in board", ConsoleText(form.ConsoleBox))
         Assert.False(form.Button8.Enabled)
         form.Close()
     End Sub
@@ -39,11 +39,11 @@ Public Class Rtd2120Tests
     Public Sub EraseThenBlankCheckPasses()
         Dim form = Detect(Image())
         form.Button10.PerformClick()
-        Assert.Contains(LogMessages.BlankCheckFailed, ConsoleText(form))
+        Assert.Contains(LogMessages.BlankCheckFailed, ConsoleText(form.ConsoleBox))
         form.Button9.PerformClick()
         form.Button10.PerformClick()
-        Assert.Contains(StringTable.GetString(27128), ConsoleText(form))
-        Assert.Contains(LogMessages.BlankCheckPassed, ConsoleText(form))
+        Assert.Contains(StringTable.GetString(27128), ConsoleText(form.ConsoleBox))
+        Assert.Contains(LogMessages.BlankCheckPassed, ConsoleText(form.ConsoleBox))
         form.Close()
     End Sub
 
@@ -53,10 +53,10 @@ Public Class Rtd2120Tests
         form.dataopen = Image()
         form.CheckBox4.Checked = True
         form.Button11.PerformClick()
-        Assert.Contains(StringTable.GetString(28832), ConsoleText(form))
+        Assert.Contains(StringTable.GetString(28832), ConsoleText(form.ConsoleBox))
         form.dataopen(70000) = form.dataopen(70000) Xor 1
         form.Button12.PerformClick()
-        Assert.Contains(StringTable.GetString(31230), ConsoleText(form))
+        Assert.Contains(StringTable.GetString(31230), ConsoleText(form.ConsoleBox))
         form.Close()
     End Sub
 
