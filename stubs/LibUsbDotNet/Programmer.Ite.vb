@@ -1,7 +1,8 @@
 ' ITE part of the programmer stand-in (requests 0xA1, 0xA2, 0xA3), not the real device: a plain model of
 ' an ITE 8580 behind the programmer. 0xA1 IN gives its ID bytes; 0xA1 OUT takes the setup bytes, selects
 ' (0xFD on value 5) and deselects (0xFE) its flash and shifts command bytes out (value 8); 0xA2 streams
-' bytes in; 0xA3 programs pages. The flash is Memory.
+' bytes in; 0xA3 programs pages. The flash is Memory. 0xA1 values 46-48 are a register window: 47 and 46
+' take the register address's high and low bytes, 48 reads or writes that register.
 Namespace Global.LibUsbDotNet.StandIn
 
     Partial Public Class Programmer
@@ -15,6 +16,8 @@ Namespace Global.LibUsbDotNet.StandIn
         Private ReadOnly iteFrame As New List(Of Byte)
         ''' <summary>Flash address (or ID position) of the next byte streamed in or programmed.</summary>
         Private iteAddress As Integer
+        Private ReadOnly iteRegisters(&HFFFF) As Byte
+        Private iteRegister As Integer
 
         Private Sub AddIte()
             handlers.Add(AddressOf IteRequest)
@@ -23,6 +26,7 @@ Namespace Global.LibUsbDotNet.StandIn
         Private Function IteRequest(request As Byte, value As Integer, index As Integer, isIn As Boolean, data As Byte()) As Integer
             Select Case request
                 Case &HA1
+                    If isIn AndAlso value = 48 Then Return CopyOut({iteRegisters(iteRegister)}, data)
                     If isIn Then Return If(value > 2, NotMine, CopyOut({IteId(value)}, data))
                     Select Case value
                         Case 4, 6, 7, 39
@@ -35,6 +39,12 @@ Namespace Global.LibUsbDotNet.StandIn
                             If iteSelected Then iteFrame.Add(data(0))
                             ' Command byte and three address bytes, high byte first.
                             If iteFrame.Count = 4 Then iteAddress = (CInt(iteFrame(1)) << 16) Or (CInt(iteFrame(2)) << 8) Or iteFrame(3)
+                        Case 46
+                            iteRegister = (iteRegister And &HFF00) Or data(0)
+                        Case 47
+                            iteRegister = (iteRegister And &HFF) Or (CInt(data(0)) << 8)
+                        Case 48
+                            iteRegisters(iteRegister) = data(0)
                         Case Else
                             Return NotMine
                     End Select
