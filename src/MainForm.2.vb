@@ -150,7 +150,7 @@ Partial Public Class MainForm
             filepath = OpenFileDialog1.FileName
             Core.AppGlobals.GetFileApi().readfilebin(filepath, dataopen)
             file_open = True
-            Me.Text = Application.ProductName & " " & "[" & filepath
+            Me.Text = Application.ProductName & " " & "[" & filepath & "]"
             ' Only the first 256 bytes are drawn on open. Shorter files are drawn up to their last
             ' byte.
             If dataopen.Length < 255 Then
@@ -163,9 +163,14 @@ Partial Public Class MainForm
             ' 4096 bytes gives 256 rows and a scroll maximum of 249. 40 bytes gives 2.5, which
             ' rounds to 2.
             leninhex = CInt(dataopen.Length / 16)
-            VScrollBar1.Maximum = (leninhex - 7)
+            VScrollBar1.Maximum = Math.Max(leninhex - 7, 0)
 
         End If
+    End Sub
+
+    ' The bar's value is the first row shown; 16 rows of 16 bytes are drawn from there.
+    Private Sub VScrollBar1_Scroll(sender As Object, e As ScrollEventArgs) Handles VScrollBar1.Scroll
+        If dataopen IsNot Nothing Then hex_viwer(dataopen, e.NewValue * 16, e.NewValue * 16 + 255)
     End Sub
 
 

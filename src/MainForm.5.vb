@@ -159,11 +159,7 @@ Partial Public Class MainForm
         fs.Close()
     End Sub
 
-    ''' <summary>
-    ''' Without a Handles clause, this runs only if it is attached with AddHandler. The same holds
-    ''' for OnLanguage4Click.
-    ''' </summary>
-    Private Sub OnLanguage3Click(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub OnLanguage3Click(ByVal e As Object, ByVal o As EventArgs) Handles العربيةToolStripMenuItem.Click
         SetLanguage(3)
         Dim binWriter As BinaryWriter
         Dim fs As New FileStream(Application.StartupPath & StringTable.GetString(29936), FileMode.Create)
@@ -173,7 +169,7 @@ Partial Public Class MainForm
         fs.Close()
     End Sub
 
-    Private Sub OnLanguage4Click(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub OnLanguage4Click(ByVal e As Object, ByVal o As EventArgs) Handles РortuguêsToolStripMenuItem.Click
         SetLanguage(4)
         Dim binWriter As BinaryWriter
         Dim fs As New FileStream(Application.StartupPath & StringTable.GetString(29936), FileMode.Create)
