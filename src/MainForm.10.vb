@@ -680,25 +680,21 @@ exits:
     ''' Flash command &amp;H06 (write enable) in its own select / deselect frame.
     ''' </summary>
     Public Sub WriteEnableITE()
-        Dim valid(1 - 1) As Byte
-        valid(0) = &HFD
-        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, valid, 5, 0)
-        valid(0) = &H6
-        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, valid, 8, 0)
-        valid(0) = &HFE
-        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, valid, 5, 0)
-        valid(0) = &H0
-        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, valid, 8, 0)
+        FlashCommandITE(&H6)
     End Sub
 
     ''' <summary>
     ''' Flash command &amp;H04 (write disable) in its own select / deselect frame.
     ''' </summary>
     Public Sub WriteDisableITE()
+        FlashCommandITE(&H4)
+    End Sub
+
+    Private Sub FlashCommandITE(ByVal command As Byte)
         Dim valid(1 - 1) As Byte
         valid(0) = &HFD
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, valid, 5, 0)
-        valid(0) = &H4
+        valid(0) = command
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, valid, 8, 0)
         valid(0) = &HFE
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, valid, 5, 0)
