@@ -251,16 +251,7 @@ Partial Public Class MainForm
                 PrintConsole("SN    HI:" & Hex(data_id(0)) & Hex(data_id(1)) & Hex(data_id(2)))
 
             Else
-                data_write1(0) = &H1
-                Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 39, 0)
-                data_write1(0) = &H80
-                Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 39, 0)
-                data_write1(0) = &HFF
-                Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 4, 0)
-                data_write1(0) = &H7F
-                Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 7, 0)
-                data_write1(0) = &HFF
-                Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 6, 0)
+                SetupITE8580()
                 data_write1(0) = &HFE
                 Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 5, 0)
                 data_write1(0) = &H9F
