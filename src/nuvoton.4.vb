@@ -46,6 +46,10 @@ Partial Public Class nuvoton
         RunSpiSequence()
     End Sub
 
+    Private Sub OnClearConsoleRequested(e As Object, o As EventArgs) Handles Button14.Click
+        ConsoleBox.Items.Clear()
+    End Sub
+
     Public Sub PrintConsole(ByVal Msg As String)
         If Me.InvokeRequired Then
             Dim d As New cbPrintConsole(AddressOf PrintConsole)

@@ -84,6 +84,8 @@ Public Class OpStreamTests
             panel.Show()
             panel.Button38.PerformClick()
             Assert.Equal("1F 0 0 0", panel.ConsoleBox.Items(0))
+            panel.Button14.PerformClick()
+            Assert.Equal(0, panel.ConsoleBox.Items.Count)
             panel.Button15.PerformClick()
             panel.Button37.PerformClick()
             Assert.Equal("1F-0-0-0", panel.Label11.Text)

@@ -1,8 +1,8 @@
-' Plain stand-in for the USB chip programmer (vendor 0x2828, product 0x2013), not the real device.
+' Plain stand-in for the USB chip programmer (vendor 0x2828, product 0x2013, 0x2014 in DFU mode), not the real device.
 ' It is attached only while the environment variable GARRILIN_CHIP names a chip-image file; its chip
 ' memory is that file's bytes, loaded once and kept in memory. It answers as an unactivated unit:
 ' no serial slot, no USB serial string and no feature record holds a valid activation.
-' Each chip family's requests live in a Programmer.*.vb part of this class.
+' Each chip family's requests, and DFU mode, live in a Programmer.*.vb part of this class.
 Imports LibUsbDotNet.Main
 
 Namespace Global.LibUsbDotNet.StandIn
@@ -93,6 +93,7 @@ Namespace Global.LibUsbDotNet.StandIn
                 Dim value As Integer = setup.Value And &HFFFF
                 Dim index As Integer = setup.Index And &HFFFF
                 Dim isIn As Boolean = (setup.RequestType And &H80) <> 0
+                If InDfuMode Then Return DfuRequest(setup, data)
                 For Each handler In handlers
                     Dim count As Integer = handler(setup.Request, value, index, isIn, data)
                     If count <> NotMine Then Return count

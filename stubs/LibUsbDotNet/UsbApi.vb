@@ -1,4 +1,4 @@
-' Stand-in for the LibUsbDotNet library: only the members that src/ calls (SPI_API.vb).
+' Stand-in for the LibUsbDotNet library: only the members that src/ calls (SPI_API.vb, dfu_api.vb).
 ' It is not the published library. The one device it finds is the programmer stand-in in
 ' Programmer.vb, attached only while the environment variable GARRILIN_CHIP names a chip image.
 Imports LibUsbDotNet.Info
@@ -56,14 +56,19 @@ Namespace Global.LibUsbDotNet.Main
     ''' <summary>An enumerated device: here only the programmer stand-in, when it is attached.</summary>
     Public Class UsbRegistry
         Public ReadOnly Vid As Integer = StandIn.Programmer.VendorId
-        Public ReadOnly Pid As Integer = StandIn.Programmer.ProductId
+        Public ReadOnly Pid As Integer
+
+        Friend Sub New(unit As StandIn.Programmer)
+            Pid = unit.CurrentProductId
+        End Sub
     End Class
 
     Public Class UsbRegDeviceList
         Public Function Find(finder As UsbDeviceFinder) As UsbRegistry
-            If StandIn.Programmer.Attached() Is Nothing Then Return Nothing
-            If finder.Vid <> StandIn.Programmer.VendorId OrElse finder.Pid <> StandIn.Programmer.ProductId Then Return Nothing
-            Return New UsbRegistry()
+            Dim unit As StandIn.Programmer = StandIn.Programmer.Attached()
+            If unit Is Nothing Then Return Nothing
+            If finder.Vid <> StandIn.Programmer.VendorId OrElse finder.Pid <> unit.CurrentProductId Then Return Nothing
+            Return New UsbRegistry(unit)
         End Function
     End Class
 
