@@ -171,6 +171,8 @@ Partial Public Class MainForm
         temp_reg2 = valid(0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HA1, valid, 2, 0)
         temp_reg3 = valid(0)
+        ' Each detection starts with no 8580 found.
+        IsIte8580 = False
 
         If (temp_reg1 = &H18) Then
 
@@ -200,7 +202,7 @@ Partial Public Class MainForm
             Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 8, 0)
             data_write1(0) = &HFD
             Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 5, 0)
-            data_write1(0) = &H0
+            data_write1(0) = &H9F
             Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 8, 0)
             Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HA2, data_id, 0, 0)
             data_write1(0) = &HFE
@@ -210,10 +212,9 @@ Partial Public Class MainForm
 
             ' Hex does not pad, so the bytes 1, &H23 and the bytes &H12, 3 both print as 123.
             PrintConsole("SN    HI:" & Hex(data_id(0)) & Hex(data_id(1)) & Hex(data_id(2)))
-        End If
 
         ' Buttons 8 to 12 are enabled only for these first bytes or for &H18 above.
-        If (temp_reg1 = &H85 Or temp_reg1 = &H89 Or temp_reg1 = &H88 Or temp_reg1 = &H83) Then
+        ElseIf (temp_reg1 = &H85 Or temp_reg1 = &H89 Or temp_reg1 = &H88 Or temp_reg1 = &H83) Then
 
             If (temp_reg2 = &H80 Or temp_reg2 = &H87 Or temp_reg2 = &H47) Then
                 IsIte8580 = True
@@ -266,7 +267,6 @@ Partial Public Class MainForm
                 data_write1(0) = &H0
                 Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, data_write1, 8, 0)
                 PrintConsole("SN    HI:" & Hex(data_id(0)) & Hex(data_id(1)) & Hex(data_id(2)))
-                IsIte8580 = False
             End If
             Button8.Enabled = True
             Button9.Enabled = True

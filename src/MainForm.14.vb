@@ -17,7 +17,7 @@ Partial Public Class MainForm
         Dim reggg As Byte = 1
         Dim i, j As Int16
 
-        Dim big_array(2000) As Byte
+        Dim big_array(1379) As Byte
 
 
 
@@ -89,6 +89,9 @@ Partial Public Class MainForm
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, New Byte() {&H0, &HB, start, start_1, &H1, &H0, &H2, &H9, &H9, &H0, &H0, &H0, &H1, &HC, &H9, &H0, &H0, &H0}, 0, 0) 'nastavim adresu
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, ep_in_byte_array, 0, 0) 'citam globalne data
 
+        dataopen = big_array
+        hex_viwer(dataopen, 0, 255)
+        VScrollBar1.Maximum = dataopen.Length / 16 - 7
     End Sub
     ' zapise zakladne veci
     Private Sub OnWriteBootClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button74.Click

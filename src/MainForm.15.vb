@@ -924,6 +924,7 @@ Partial Public Class MainForm
         ToolStripProgressBar1.Maximum = 512
         ToolStripProgressBar1.ForeColor = Color.Green
         PrintConsole(Messages.LogMessages.nacitamnaalgoritmusu & Now)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, WriteBuffer, 0, 0)
         ' The same argument 1 goes with every one of the 512 reads. Each 256-byte reply overwrites
         ' the previous one in ReadBuffer.
         For i As Integer = 0 To 511

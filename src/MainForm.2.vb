@@ -181,11 +181,12 @@ Partial Public Class MainForm
     Sub SafeToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SafeToolStripMenuItem.Click
         If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' FileMode.Create overwrites an existing file. The loaded bytes are written unchanged.
-            Dim newFile As New FileStream(SaveFileDialog1.FileName, FileMode.Create)
-            Dim writer As New BinaryWriter(newFile)
-            writer.Write(dataopen)
-            writer.Close()
-            newFile.Close()
+            ' The file is closed even when the write throws.
+            Using newFile As New FileStream(SaveFileDialog1.FileName, FileMode.Create)
+                Dim writer As New BinaryWriter(newFile)
+                writer.Write(dataopen)
+                writer.Close()
+            End Using
         End If
     End Sub
 

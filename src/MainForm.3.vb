@@ -772,7 +772,7 @@ Partial Public Class MainForm
         End If
         If status(7) = 1 Then
             PrintConsole(Messages.LogMessages.iOUdwTtwbT)
-        Else
+        ElseIf status(7) <> 2 Then
             PrintConsole("Firmware is running in transceiver mode")
         End If
         If status(7) = 2 Then

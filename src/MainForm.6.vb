@@ -329,22 +329,22 @@ Partial Public Class MainForm
 
     Private Sub EncryptBufferWithPassword(ByVal e As Object, ByVal o As EventArgs)
 
-        ' InputBox returns an empty string when cancelled. That empty string is passed on as the
-        ' password.
+        ' InputBox returns an empty string when cancelled, and then nothing is encrypted.
         Dim text As String = InputBox(StringTable.GetString(30634), "", "")
+        If text = "" Then Return
 
         Try
             Dim text3 As String = text
             Dim encod As New Simple3Des(text3)
 
             ' dataopen is replaced only after EncryptData returns. If anything throws, the
-            ' exception is swallowed and the buffer keeps its previous contents.
+            ' message is shown and the buffer keeps its previous contents.
             Dim ee() As Byte = encod.EncryptData(dataopen)
             dataopen = ee
 
             text3 = StringTable.GetString(30680)
         Catch ex As Exception
-
+            PrintConsole(ex.Message)
         End Try
     End Sub
     ''' <summary>
@@ -509,7 +509,7 @@ Partial Public Class MainForm
             Next
 
             ToolStripProgressBar1.Value = i
-            percent = i / ((SizeSpi / 16384) - 1) * 100
+            percent = i / Math.Max((SizeSpi / 16384) - 1, 1) * 100
             ToolStripStatusLabel1.Text = CStr(percent) + StringTable.GetString(27086)
         Next
 
@@ -562,7 +562,7 @@ finished:
             ' Block v lands at offset 16384 * v. Example: v = 2 goes to 32768.
             Array.Copy(buff_flash, 0, tmp_array_flash, start_count, 16384)
             ToolStripProgressBar1.Value = v
-            percent = v / ((count_read_spi / 16384) - 1) * 100
+            percent = v / Math.Max((count_read_spi / 16384) - 1, 1) * 100
             ToolStripStatusLabel1.Text = CStr(percent) + StringTable.GetString(27086)
         Next
         buf = LogMessages.ReadEnd + Now()

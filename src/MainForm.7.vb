@@ -64,8 +64,8 @@ Partial Public Class MainForm
             AppGlobals.SpiTransfer.WriteSpi(datareceive)
 
             ToolStripProgressBar1.Value = indexi
-            ' The divisor is the last chunk index, so it is 0 when only one chunk is written.
-            percent = (indexi / (lenspisize / 16384 - 1)) * 100
+            ' The divisor is the last chunk index, taken as 1 when only one chunk is written.
+            percent = (indexi / Math.Max(lenspisize / 16384 - 1, 1)) * 100
             ToolStripStatusLabel1.Text = percent & " %"
         Next
         [date] = "write flash end :" & Now
@@ -142,7 +142,7 @@ Partial Public Class MainForm
 
         Loop
 
-        If i <> 10000 Then
+        If i <> 40000 Then
 
             ToolStripProgressBar1.Value = 40000
             ToolStripStatusLabel1.Text = 100 & " %"
@@ -217,7 +217,7 @@ selesaierase:
 
             Next
             ToolStripProgressBar1.Value = i
-            percent = (i / (lennow / 16384 - 1)) * 100
+            percent = (i / Math.Max(lennow / 16384 - 1, 1)) * 100
             ToolStripStatusLabel1.Text = percent & " %"
 
         Next
@@ -256,20 +256,23 @@ selesaidong:
 
     Private Sub EncryptDataOnClick(e As Object, o As EventArgs)
 
-        ' The file goes into FwBin, while the encryption below works on dataopen.
+        ' The file goes into FwBin, and the encryption below works on it.
         FwBin = HexFileTools.DownloadBytes("spi flash")
         If (HexFileTools.LastError <> Nothing) Then
             PrintConsole(HexFileTools.LastError)
         End If
+        If FwBin Is Nothing Then Return
 
 
         Dim dataenc As Byte()
         Dim res As String
         Dim input As String
         input = InputBox("masukturunan", "", "")
+        ' A cancelled prompt gives an empty string and encrypts nothing.
+        If input = "" Then Return
         res = input
         Dim encryp2120 As New Simple3Des(res)
-        dataenc = encryp2120.EncryptData(dataopen)
+        dataenc = encryp2120.EncryptData(FwBin)
         dataopen = dataenc
 
     End Sub
@@ -411,7 +414,7 @@ selesaidong:
 
     ''' <summary>
     ''' Writes whatever dataopen holds at this moment. The read and probe handlers replace it, and
-    ''' EncryptDataOnClick encrypts it in place.
+    ''' EncryptDataOnClick replaces it with the encrypted file.
     ''' </summary>
     Private Sub SaveRtdData(e As Object, o As EventArgs)
         WriteRTD2120(dataopen)

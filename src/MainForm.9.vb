@@ -42,11 +42,11 @@ Partial Public Class MainForm
     End Sub
 
     Public Sub Button3_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        ' Holds indexes 0 to 30, so at most 31 names fit.
-        ReDim fileserver(30)
         Dim server As String
         server = ShowFtpDirInfo(Resources2.StringTable.GetString(31312), Resources2.StringTable.GetString(31358), Resources2.StringTable.GetString(31378))
         PrintConsole(server.Length)
+        ' One name for each whole 77-character line of the listing.
+        ReDim fileserver(server.Length \ 77 - 1)
         Dim counter As Double = 0
         For index As Double = counter To server.Length / 77 - 1
             fileserver(index) = New String(server.ToCharArray(index * 77 + 56, 20))
@@ -140,26 +140,31 @@ Partial Public Class MainForm
             Dim request As FtpWebRequest = DirectCast(System.Net.WebRequest.Create(FtpFile), FtpWebRequest)
 
             'Anonymous login - no need to set credentials.
-            Dim response As FtpWebResponse = DirectCast(request.GetResponse(), FtpWebResponse)
-            Dim responseStream As Stream = response.GetResponseStream()
-            Dim ByteBuffer() As Byte
-            ' Indexes 0 to 100000 make room for at most 100001 bytes. Nothing past that is read.
-            ReDim ByteBuffer(100000)
-            Dim LeftToRead As Integer = ByteBuffer.Length
-            Dim FillPosition As Integer = 0
-            While LeftToRead > 0
-                Dim Read As Integer
-                Read = responseStream.Read(ByteBuffer, FillPosition, LeftToRead)
-                ' A zero-byte read means the stream has ended.
-                If Read = 0 Then Exit While
-                FillPosition = FillPosition + Read
-                LeftToRead = LeftToRead - Read
-            End While
-            ' Trims the buffer to the bytes actually received. An empty download gives a
-            ' zero-length array.
-            ReDim Preserve ByteBuffer(FillPosition - 1)
+            Using response As FtpWebResponse = DirectCast(request.GetResponse(), FtpWebResponse)
+                Dim responseStream As Stream = response.GetResponseStream()
+                Dim ByteBuffer() As Byte
+                ' Indexes 0 to 100000 make room for 100001 bytes; a full buffer doubles.
+                ReDim ByteBuffer(100000)
+                Dim LeftToRead As Integer = ByteBuffer.Length
+                Dim FillPosition As Integer = 0
+                While LeftToRead > 0
+                    Dim Read As Integer
+                    Read = responseStream.Read(ByteBuffer, FillPosition, LeftToRead)
+                    ' A zero-byte read means the stream has ended.
+                    If Read = 0 Then Exit While
+                    FillPosition = FillPosition + Read
+                    LeftToRead = LeftToRead - Read
+                    If LeftToRead = 0 Then
+                        ReDim Preserve ByteBuffer(2 * ByteBuffer.Length - 1)
+                        LeftToRead = ByteBuffer.Length - FillPosition
+                    End If
+                End While
+                ' Trims the buffer to the bytes actually received. An empty download gives a
+                ' zero-length array.
+                ReDim Preserve ByteBuffer(FillPosition - 1)
 
-            Return ByteBuffer
+                Return ByteBuffer
+            End Using
         Catch ex As Exception
             ' On any failure the message is left in TextError and the function returns Nothing, so
             ' callers must check for Nothing.
@@ -183,7 +188,7 @@ Partial Public Class MainForm
             Dim D As String = ""
 
             ' The old database is a run of 101-byte records. Each record goes to its own file.
-            lsta = oldbase.Length / 101
+            lsta = oldbase.Length \ 101
             For jd As Integer = 0 To lsta - 1
                 ' Start of record jd, e.g. jd = 2 starts at byte 202.
                 przn = jd * 101

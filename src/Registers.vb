@@ -3,7 +3,7 @@ Imports System.Runtime.InteropServices 'marshal
 Public Class Registers
 
     Private Sub Registers_CreateKey(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        My.Computer.Registry.CurrentUser.CreateSubKey("SvodProgram") 'Add our subkey
+        My.Computer.Registry.CurrentUser.CreateSubKey("SvodProgram").Close() 'Add our subkey
     End Sub
 
     Private Sub Registers_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load

@@ -217,8 +217,9 @@ Public Class SPI_API
         Dim Length As Integer
         ' The three enums use separate bits, so OR-ing them packs all settings into one value
         ' field. Clock uses bits 0-1 and 7, mode bits 2-3, and order bit 5. For example, FOSC_8
-        ' (&H81) Or MODE_1 (&H4) Or LSB_FIRST (&H20) gives &HA5.
-        Dim sends As Short = clock Or mode Or order
+        ' (&H81) Or MODE_1 (&H4) Or LSB_FIRST (&H20) gives &HA5. An unspecified mode or order adds
+        ' no bits.
+        Dim sends As Short = clock Or If(mode = SPI_MODE.SPI_UNSPECIFIED, 0, mode) Or If(order = SPI_ORDER.SPI_UNSPECIFIED, 0, order)
         Dim usbSetupPacketReadConfig As New UsbSetupPacket(&H40, &H8F, sends, 0S, 0S)
 
         If MyUsbDevice.ControlTransfer(usbSetupPacketReadConfig, Nothing, 0, Length) Then
@@ -316,7 +317,8 @@ Public Class SPI_API
     Public Function USB_Setup_Write(ByVal CMD As Byte, ByVal WriteBuffer() As Byte, Optional ByVal Param1 As UShort = 0, Optional ByVal Param2 As UShort = 0) As Integer
         Dim IsWritten As Boolean
         Dim BytesWritten As Integer
-        Dim usbSetupPacket As New UsbSetupPacket(&H40, CMD, CShort(Param1), CShort(Param2), CShort(WriteBuffer.Length))
+        ' The setup fields are Short: a UShort above 32767 goes as the Short of the same 16 bits.
+        Dim usbSetupPacket As New UsbSetupPacket(&H40, CMD, CShort(CInt(Param1) << 16 >> 16), CShort(CInt(Param2) << 16 >> 16), CShort(WriteBuffer.Length))
         BytesWritten = 0
         IsWritten = MyUsbDevice.ControlTransfer(usbSetupPacket, WriteBuffer, WriteBuffer.Length, BytesWritten)
         ' This returns the byte count of the data stage, not a success flag, so 0 is returned both
@@ -339,7 +341,7 @@ Public Class SPI_API
     Public Function USB_Setup_Write_CMD(ByVal CMD As Byte, Optional ByVal Param1 As UShort = 0, Optional ByVal Param2 As UShort = 0) As Byte
         Dim IsAck As Boolean
         Dim BytesRead As Integer
-        Dim usbSetupPacket As New UsbSetupPacket(&H40, CMD, CShort(Param1), CShort(Param2), CShort(0))
+        Dim usbSetupPacket As New UsbSetupPacket(&H40, CMD, CShort(CInt(Param1) << 16 >> 16), CShort(CInt(Param2) << 16 >> 16), CShort(0))
         BytesRead = 0
         IsAck = MyUsbDevice.ControlTransfer(usbSetupPacket, Nothing, 0, BytesRead)
         Return CByte(BytesRead)
@@ -363,7 +365,7 @@ Public Class SPI_API
 
         Dim IsWritten As Boolean
         Dim BytesWritten As Integer
-        Dim usbSetupPacketWrite As New UsbSetupPacket(&H40, &H8B, CShort(Param1), CShort(Param2), CShort(ReadDataBuffer.Length))
+        Dim usbSetupPacketWrite As New UsbSetupPacket(&H40, &H8B, CShort(CInt(Param1) << 16 >> 16), CShort(CInt(Param2) << 16 >> 16), CShort(ReadDataBuffer.Length))
         ' The four zero bytes are the data stage of this request. The result of the transfer is
         ' not checked before the bulk read starts.
         MyUsbDevice.ControlTransfer(usbSetupPacketWrite, ReadDataBuffer, ReadDataBuffer.Length, BytesWritten)

@@ -29,6 +29,8 @@ Public Class oldbase
         Dim i As Integer
         Dim filename As String = ""
         Dim bank As Integer = 0
+        ' Nothing is saved before a file is opened.
+        If FileBytes Is Nothing Then Return
         ' Integer division drops a trailing partial record: 250 bytes gives 2 records, and the
         ' last 48 bytes are ignored.
         bank = FileBytes.Length \ 101

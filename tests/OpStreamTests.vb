@@ -34,6 +34,10 @@ Public Class OpStreamTests
         Assert.Contains("STATUS 94", text)
         form.Button8.PerformClick()
         Assert.Equal(image, form.dataopen)
+        ' Load_Algorithm's setup reads the first flash word into the data registers 0xFF001D-0xFF001A.
+        Run(form, "Load_Algorithm")
+        Dim regs = Programmer.Attached().TargetBytes
+        Assert.Equal(image.Take(4), {regs(&HFF001DUI), regs(&HFF001CUI), regs(&HFF001BUI), regs(&HFF001AUI)})
     End Sub
 
     <Fact>
@@ -75,6 +79,8 @@ Public Class OpStreamTests
         Dim ram = Programmer.Attached().TargetBytes
         Assert.All(Enumerable.Range(&H10000, 346 * 4), Sub(a) Assert.True(ram.ContainsKey(CUInt(a))))
         Assert.Equal(New Byte() {&H10, &H1, &H25, &H58}, {ram(&H1030CUI), ram(&H1030DUI), ram(&H1030EUI), ram(&H1030FUI)})
+        ' Cam2 out reads 345 of those words back into the buffer.
+        Assert.Equal(Enumerable.Range(&H10000, 345 * 4).Select(Function(a) ram(CUInt(a))), form.dataopen)
     End Sub
 
     <Fact>

@@ -79,6 +79,15 @@ Public Class SpiFlashTests
     End Sub
 
     <Fact>
+    Public Sub WritesAndVerifiesAOneBlockChip()
+        Dim form = Detected(New Byte(&H3FFF) {}, 1)
+        form.dataopen = Chip(7).Take(&H4000).ToArray()
+        form.Button11.PerformClick()
+        Assert.Equal("verify data done...", LastLine(form))
+        Assert.Equal(form.dataopen, LibUsbDotNet.StandIn.Programmer.Attached().Memory)
+    End Sub
+
+    <Fact>
     Public Sub LockWritesTheTickedBits()
         Dim form = Detected(Chip(5), 1)
         form.Button2.PerformClick()

@@ -51,7 +51,9 @@ Module AppGlobals
 
         System.Windows.Forms.Application.Run(MainForm)
 
-
+        ' The poll thread ends before the connection is shut down.
+        IsShuttingDown = True
+        thread.Join()
         Shutdown()
     End Sub
 

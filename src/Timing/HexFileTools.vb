@@ -267,9 +267,9 @@ Module HexFileTools
         Dim index As Byte = 0
         Dim result As String = ""
 
-        For index = 0 To length
+        For index = 1 To length
             Randomize()
-            result &= Chr(97 + Int((25 * Rnd()) + 1))
+            result &= Chr(97 + Int(26 * Rnd()))
         Next
 
         Return (result)
@@ -284,29 +284,35 @@ Module HexFileTools
             Dim request As HttpWebRequest = DirectCast(WebRequest.Create(url), HttpWebRequest)
             request.Timeout = 5000
             request.Credentials = New NetworkCredential("USERNAME", "PASSWORD")
-            Dim response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
+            Using response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
 
-            responseStream = response.GetResponseStream()
+                responseStream = response.GetResponseStream()
 
-            ReDim buffer(100000)
-            remaining = buffer.Length
-            received = 0
+                ReDim buffer(100000)
+                remaining = buffer.Length
+                received = 0
 
-            responseStream.ReadTimeout = 5000
+                responseStream.ReadTimeout = 5000
 
-            While remaining > 0
-                Dim bytesRead As Int32 = responseStream.Read(buffer, received, remaining)
+                While remaining > 0
+                    Dim bytesRead As Int32 = responseStream.Read(buffer, received, remaining)
 
-                If bytesRead = 0 Then
-                    Exit While
-                End If
+                    If bytesRead = 0 Then
+                        Exit While
+                    End If
 
-                received += bytesRead
-                remaining -= bytesRead
-            End While
+                    received += bytesRead
+                    remaining -= bytesRead
+                    ' A full buffer doubles, so a longer file is read to its end.
+                    If remaining = 0 Then
+                        ReDim Preserve buffer(2 * buffer.Length - 1)
+                        remaining = buffer.Length - received
+                    End If
+                End While
 
-            ReDim Preserve buffer(received - 1)
-            Return (buffer)
+                ReDim Preserve buffer(received - 1)
+                Return (buffer)
+            End Using
 
         Catch ex As System.Exception
             LastError = ex.Message
@@ -330,10 +336,15 @@ Module HexFileTools
         Using response As WebResponse = request.GetResponse()
             Using responseStream As Stream = response.GetResponseStream()
                 Dim bytesRead As Int32
+                Dim received As Int32 = 0
                 Do
-                    bytesRead = responseStream.Read(buffer, 0, buffer.Length)
+                    ' Each chunk goes after the last; a full buffer doubles.
+                    If received = buffer.Length Then ReDim Preserve buffer(2 * buffer.Length - 1)
+                    bytesRead = responseStream.Read(buffer, received, buffer.Length - received)
+                    received += bytesRead
                 Loop While bytesRead <> 0
                 responseStream.Close()
+                ReDim Preserve buffer(received - 1)
             End Using
             response.Close()
         End Using
