@@ -314,11 +314,15 @@ Public Class SPI_API
     End Sub
 #Region "PIC Read/ Write Buffer Functions"
 
+    ''' <summary>The setup fields are Short: a UShort above 32767 goes as the Short of the same 16 bits.</summary>
+    Private Shared Function ToSetupWord(ByVal value As UShort) As Short
+        Return CShort(CInt(value) << 16 >> 16)
+    End Function
+
     Public Function USB_Setup_Write(ByVal CMD As Byte, ByVal WriteBuffer() As Byte, Optional ByVal Param1 As UShort = 0, Optional ByVal Param2 As UShort = 0) As Integer
         Dim IsWritten As Boolean
         Dim BytesWritten As Integer
-        ' The setup fields are Short: a UShort above 32767 goes as the Short of the same 16 bits.
-        Dim usbSetupPacket As New UsbSetupPacket(&H40, CMD, CShort(CInt(Param1) << 16 >> 16), CShort(CInt(Param2) << 16 >> 16), CShort(WriteBuffer.Length))
+        Dim usbSetupPacket As New UsbSetupPacket(&H40, CMD, ToSetupWord(Param1), ToSetupWord(Param2), CShort(WriteBuffer.Length))
         BytesWritten = 0
         IsWritten = MyUsbDevice.ControlTransfer(usbSetupPacket, WriteBuffer, WriteBuffer.Length, BytesWritten)
         ' This returns the byte count of the data stage, not a success flag, so 0 is returned both
@@ -341,7 +345,7 @@ Public Class SPI_API
     Public Function USB_Setup_Write_CMD(ByVal CMD As Byte, Optional ByVal Param1 As UShort = 0, Optional ByVal Param2 As UShort = 0) As Byte
         Dim IsAck As Boolean
         Dim BytesRead As Integer
-        Dim usbSetupPacket As New UsbSetupPacket(&H40, CMD, CShort(CInt(Param1) << 16 >> 16), CShort(CInt(Param2) << 16 >> 16), CShort(0))
+        Dim usbSetupPacket As New UsbSetupPacket(&H40, CMD, ToSetupWord(Param1), ToSetupWord(Param2), CShort(0))
         BytesRead = 0
         IsAck = MyUsbDevice.ControlTransfer(usbSetupPacket, Nothing, 0, BytesRead)
         Return CByte(BytesRead)
@@ -365,7 +369,7 @@ Public Class SPI_API
 
         Dim IsWritten As Boolean
         Dim BytesWritten As Integer
-        Dim usbSetupPacketWrite As New UsbSetupPacket(&H40, &H8B, CShort(CInt(Param1) << 16 >> 16), CShort(CInt(Param2) << 16 >> 16), CShort(ReadDataBuffer.Length))
+        Dim usbSetupPacketWrite As New UsbSetupPacket(&H40, &H8B, ToSetupWord(Param1), ToSetupWord(Param2), CShort(ReadDataBuffer.Length))
         ' The four zero bytes are the data stage of this request. The result of the transfer is
         ' not checked before the bulk read starts.
         MyUsbDevice.ControlTransfer(usbSetupPacketWrite, ReadDataBuffer, ReadDataBuffer.Length, BytesWritten)
