@@ -96,11 +96,11 @@ Partial Public Class MainForm
         ComboBox1.SelectedIndex = 0
         Platform = My.Computer.Info.OSFullName
         file_open = False
-        PrintConsole(Messages.LogMessages.msg19 & "GARRILIN v" & String.Format(My.Application.Info.Version.ToString) & Messages.LogMessages.msg20)
-        PrintConsole(Messages.LogMessages.msg21 & Platform)
+        PrintConsole(Messages.LogMessages.Welcome & "GARRILIN v" & String.Format(My.Application.Info.Version.ToString) & Messages.LogMessages.WelcomeEnd)
+        PrintConsole(Messages.LogMessages.OperatingSystem & Platform)
         PrintConsole(CStr(My.Computer.Registry.GetValue(sys_path_HKLM, "ProductName", "")))
 
-        PrintConsole(Messages.LogMessages.msg22)
+        PrintConsole(Messages.LogMessages.ConnectProgrammer)
 
         RadioButton9.Checked = True
         Dim usbfile As New FileInfo(Application.StartupPath & "\LibUsbDotNet.dll")
@@ -108,7 +108,7 @@ Partial Public Class MainForm
         ' Startup stops here before FormIsLoaded is set, so a missing USB library leaves that flag
         ' False.
         If usbfile.Exists = False Then
-            MsgBox(Messages.LogMessages.msg23, MsgBoxStyle.Critical, "Error!")
+            MsgBox(Messages.LogMessages.LibUsbNotFound, MsgBoxStyle.Critical, "Error!")
             Me.Close()
             Return
         End If

@@ -45,7 +45,7 @@ Partial Public Class MainForm
                     offset = 0
                     i = 0
                     lenght = 0
-                    chip_id = Messages.LogMessages.TeDdrApW1L + DateAndTime.Now
+                    chip_id = Messages.LogMessages.Kb9012ReadStart + DateAndTime.Now
                     PrintConsole(chip_id)
 
                     ToolStripProgressBar1.Maximum = 1023
@@ -70,16 +70,16 @@ Partial Public Class MainForm
                         ToolStripStatusLabel1.Text = lab & "%  Ð—Ð°Ð³Ñ€ÑƒÐ·ÐºÐ° Ð¤Ð°Ð¹Ð»Ð° Ð²"
                     Next
 
-                    chip_id = Messages.LogMessages.lMpdhAIvYh + DateAndTime.Now
+                    chip_id = Messages.LogMessages.Kb9012ReadEnd + DateAndTime.Now
                     PrintConsole(chip_id)
-                    PrintConsole(Messages.LogMessages.BnVdFAvkQ9)
+                    PrintConsole(Messages.LogMessages.Kb9012ReadDone)
                     file_open = True
                     hex_viwer(dataopen, 0, 255)
                     ' &H20000 / 16 gives 8192 rows of 16 bytes in the hex view.
                     lenght = (dataopen.Length / 16)
                     VScrollBar1.Maximum = lenght - 7
                 Else
-                    PrintConsole(Messages.LogMessages.F12myUxahy)
+                    PrintConsole(Messages.LogMessages.ChipNotConnected)
                 End If
             End If
 
@@ -156,7 +156,7 @@ Partial Public Class MainForm
 
         Else
             ' Reached when no programmer is connected; none of the read branches run.
-            PrintConsole(Messages.LogMessages.eegmcXJgUI)
+            PrintConsole(Messages.LogMessages.ConnectProgrammerFirst)
         End If
     End Sub
 
@@ -171,7 +171,7 @@ Partial Public Class MainForm
                     PrintConsole("KB9012 connected")
                     EnableChipButtons()
                 Else
-                    PrintConsole(Messages.LogMessages.F12myUxahy)
+                    PrintConsole(Messages.LogMessages.ChipNotConnected)
                 End If
             End If
 
@@ -199,7 +199,7 @@ Partial Public Class MainForm
                 InitializeDevice()
             End If
         Else
-            PrintConsole(Messages.LogMessages.eegmcXJgUI)
+            PrintConsole(Messages.LogMessages.ConnectProgrammerFirst)
         End If
     End Sub
 
@@ -244,7 +244,7 @@ Partial Public Class MainForm
                 If connect9012 Then
                     SweepWriteTest()
                 Else
-                    PrintConsole(Messages.LogMessages.F12myUxahy)
+                    PrintConsole(Messages.LogMessages.ChipNotConnected)
                 End If
             End If
 
@@ -284,7 +284,7 @@ Partial Public Class MainForm
                 ProgramFirmwareImage()
             End If
         Else
-            PrintConsole(Messages.LogMessages.eegmcXJgUI)
+            PrintConsole(Messages.LogMessages.ConnectProgrammerFirst)
         End If
     End Sub
 
@@ -368,7 +368,7 @@ Partial Public Class MainForm
                         PrintConsole("Open Bin file")
                     End If
                 Else
-                    PrintConsole(Messages.LogMessages.F12myUxahy)
+                    PrintConsole(Messages.LogMessages.ChipNotConnected)
 
                 End If
             End If
@@ -555,7 +555,7 @@ Partial Public Class MainForm
                 End If
             End If
         Else
-            PrintConsole(Messages.LogMessages.eegmcXJgUI)
+            PrintConsole(Messages.LogMessages.ConnectProgrammerFirst)
         End If
     End Sub
     ''' <summary>
@@ -634,7 +634,7 @@ Partial Public Class MainForm
             GenerateSerialNumber()
             writeserial = False
         End If
-        PrintConsole(Messages.LogMessages.P5VdGwb17V)
+        PrintConsole(Messages.LogMessages.ProgrammerConnected)
         Try
             ' The Try lets a Nothing or empty updatetxt pass silently, so the connect still goes
             ' on.
@@ -655,7 +655,7 @@ Partial Public Class MainForm
             ' The byte 0 test rejects the all-zero record that would otherwise pass
             ' SerialNumValid.
             If SerialNumValid(serial) And (Not serial(0) = 0) Then
-                PrintConsole(Messages.LogMessages.hINdpPu51U)
+                PrintConsole(Messages.LogMessages.SerialNumberOk)
 
                 ' Slot 0 is good, so each copy is only read and rewritten from slot 0 when it
                 ' fails validation.
@@ -681,7 +681,7 @@ Partial Public Class MainForm
                 cheack_serial = Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HFC, ser1, &H1, 0)
                 If cheack_serial Then
                     If SerialNumValid(ser1) And (Not ser1(0) = 0) Then
-                        PrintConsole(Messages.LogMessages.hINdpPu51U)
+                        PrintConsole(Messages.LogMessages.SerialNumberOk)
 
                         ' Slot 0 is repaired from slot 1.
                         Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HFC, ser1, &H0, 0)
@@ -689,7 +689,7 @@ Partial Public Class MainForm
                         cheack_serial = Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HFC, ser2, &H2, 0)
                         If cheack_serial Then
                             If SerialNumValid(ser2) And (Not ser2(0) = 0) Then
-                                PrintConsole(Messages.LogMessages.hINdpPu51U)
+                                PrintConsole(Messages.LogMessages.SerialNumberOk)
 
                                 ' Slot 2 is valid, so it is copied into slots 0 and 1.
                                 Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HFC, ser2, &H0, 0)
@@ -698,7 +698,7 @@ Partial Public Class MainForm
                                 cheack_serial = Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HFC, ser3, &H3, 0)
                                 If cheack_serial Then
                                     If SerialNumValid(ser3) And (Not ser3(0) = 0) Then
-                                        PrintConsole(Messages.LogMessages.hINdpPu51U)
+                                        PrintConsole(Messages.LogMessages.SerialNumberOk)
 
                                         Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HFC, ser3, &H0, 0)
                                         Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HFC, ser3, &H1, 0)
@@ -708,15 +708,15 @@ Partial Public Class MainForm
                                         ' is written to all four slots.
                                         read_ser_comm = Core.AppGlobals.SpiTransfer.ReadSerial()
                                         If SerialNumValid(read_ser_comm) And (Not read_ser_comm(0) = 0) Then
-                                            PrintConsole(Messages.LogMessages.hINdpPu51U)
+                                            PrintConsole(Messages.LogMessages.SerialNumberOk)
 
                                             Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HFC, read_ser_comm, &H0, 0)
                                             Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HFC, read_ser_comm, &H1, 0)
                                             Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HFC, read_ser_comm, &H2, 0)
                                             Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HFC, read_ser_comm, &H3, 0)
                                         Else
-                                            PrintConsole(Messages.LogMessages.P46mPA57RW)
-                                            PrintConsole(Messages.LogMessages.uQImfPlKkx)
+                                            PrintConsole(Messages.LogMessages.SerialNumberInvalid)
+                                            PrintConsole(Messages.LogMessages.ProgrammerNotActivated)
                                             PrintConsole(Resources2.StringTable.GetString(28202))
                                             ReqSerNum(1)
                                             read_ser()
@@ -771,7 +771,7 @@ Partial Public Class MainForm
             Core.AppGlobals.IsReconnectPending = False
         End If
         If status(7) = 1 Then
-            PrintConsole(Messages.LogMessages.iOUdwTtwbT)
+            PrintConsole(Messages.LogMessages.ProgrammerModeFirmware)
         ElseIf status(7) <> 2 Then
             PrintConsole("Firmware is running in transceiver mode")
         End If

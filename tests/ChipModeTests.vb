@@ -10,7 +10,7 @@ Public Class ChipModeTests
         form.Button9.Enabled = True
         form.Button13.PerformClick()
         form.Button9.PerformClick()
-        Assert.Equal(2, ConsoleText(form.ConsoleBox).Split(CChar(vbLf)).Count(Function(line) line = Messages.LogMessages.eegmcXJgUI))
+        Assert.Equal(2, ConsoleText(form.ConsoleBox).Split(CChar(vbLf)).Count(Function(line) line = Messages.LogMessages.ConnectProgrammerFirst))
         Assert.False(form.connect9012)
         Assert.Equal(0, form.SpiSize)
         Assert.False(form.Button8.Enabled Or form.Button10.Enabled)
