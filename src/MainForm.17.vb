@@ -484,7 +484,7 @@ Partial Public Class MainForm
     ''' 6 is 0x02 here instead of 0x00. Bytes 2 to 5 of every group, all 65 of them, hold the same
     ''' four bytes 0xE9, 0x07, 0x00, 0x00. No single repeated data byte is used.
     ''' </summary>
-    Private Sub WriteRampPattern()
+    Private Sub WriteFixedWordPattern()
         ' Again 270 elements, from upper bound 269. Any element not assigned below would go out as
         ' 0.
         Dim bzero() As Byte = New Byte(269) {}
