@@ -130,7 +130,7 @@ Partial Public Class MainForm
         Const LOOP_CNT = 50
         Const LOOP_CNT_MAIN = 31
         Dim ep_output(), ep_output_erase(), ep_input() As Byte
-        Dim MB_page_cnt As Byte = 0
+        Dim percent_done As Byte = 0
         Dim i, j, k As Int16
         Dim write_cycles As Byte
         Dim big_array(2000) As Byte
@@ -209,7 +209,7 @@ Partial Public Class MainForm
 
                 If (ep_output(56) = &H94) Then
                     ' ak dobry tak nate pozreme
-                    jj = 50
+                    jj = LOOP_CNT
 
                 End If
                 ' This is reached only when pass 49 saw no &H94. Exit Sub leaves the progress bar
@@ -225,8 +225,8 @@ Partial Public Class MainForm
             ToolStripProgressBar1.Value = jj2
             ' / is floating division here. For example, jj2 = 15 gives 15 / 31 * 100 = 48.4, which
             ' is stored as 48, and jj2 = 31 gives 100.
-            MB_page_cnt = CType((jj2 / LOOP_CNT_MAIN) * 100, Byte)
-            ToolStripStatusLabel1.Text = CStr(MB_page_cnt) & " %"
+            percent_done = CType((jj2 / LOOP_CNT_MAIN) * 100, Byte)
+            ToolStripStatusLabel1.Text = CStr(percent_done) & " %"
             Application.DoEvents()
 
         Next
