@@ -944,39 +944,39 @@ Partial Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Reads aaa bytes from the device in 256-byte blocks and returns them as a new array of
-    ''' exactly aaa bytes.
+    ''' Reads byteCount bytes from the device in 256-byte blocks and returns them as a new array of
+    ''' exactly byteCount bytes.
     ''' </summary>
-    Private Function dataopentofilee(ByRef aaa As UInt32) As Byte()
+    Private Function dataopentofilee(ByRef byteCount As UInt32) As Byte()
         Dim ReadBuffer(255) As Byte
-        ' Bound aaa - 1 gives exactly aaa elements.
-        Dim ReadBuffer2(aaa - 1) As Byte
+        ' Bound byteCount - 1 gives exactly byteCount elements.
+        Dim ReadBuffer2(byteCount - 1) As Byte
 
-        Dim ckej As UInt32 = 0
+        Dim offset As UInt32 = 0
         Dim PrecentageStatus As Byte = 0
         Dim ii As UInt16 = 0
         ' Here the bar is on a 0 to 100 scale, unlike the 512-step scale in the other two loops.
         ToolStripProgressBar1.Maximum = 100
         ToolStripProgressBar1.ForeColor = Color.Green
         PrintConsole(Messages.LogMessages.nacitamnaalgoritmusu & Now)
-        ' aaa / 256 is a Double. With a UInt16 counter, the upper bound is rounded to a whole
-        ' number. aaa is expected to be a whole number of 256-byte blocks. For example, aaa =
+        ' byteCount / 256 is a Double. With a UInt16 counter, the upper bound is rounded to a whole
+        ' number. byteCount is expected to be a whole number of 256-byte blocks. For example, byteCount =
         ' 131072 gives blocks 0 to 511.
-        For ii = 0 To (aaa / 256) - 1
+        For ii = 0 To (byteCount / 256) - 1
             Application.DoEvents()
             ' Byte offset of this block in the result. For example, block 3 starts at 768.
-            ckej = 256 * ii
+            offset = 256 * ii
             ' The block index ii is passed as the second argument, so each pass requests a
             ' different block.
             Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB6, ReadBuffer, ii, 0)
             ' Each pass copies exactly 256 bytes. The result array must have room for 256 bytes at
-            ' offset ckej, or Array.Copy throws.
-            Array.Copy(ReadBuffer, 0, ReadBuffer2, ckej, 256)
-            ' Percent of blocks done, measured against the last block index. For example, with aaa
+            ' that offset, or Array.Copy throws.
+            Array.Copy(ReadBuffer, 0, ReadBuffer2, offset, 256)
+            ' Percent of blocks done, measured against the last block index. For example, with byteCount
             ' = 131072 the divisor is 511. Block 255 gives 49.9, rounded to 50, and block 511
             ' gives exactly 100.
-            ToolStripProgressBar1.Value = (ii / ((aaa / 256) - 1)) * 100
-            PrecentageStatus = (ii / ((aaa / 256) - 1)) * 100
+            ToolStripProgressBar1.Value = (ii / ((byteCount / 256) - 1)) * 100
+            PrecentageStatus = (ii / ((byteCount / 256) - 1)) * 100
             Me.ToolStripStatusLabel1.Text = PrecentageStatus & "%"
         Next
         PrintConsole(Messages.LogMessages.dokoncenanacitanieditovanie & Now)
@@ -988,21 +988,21 @@ Partial Public Class MainForm
     ''' same offset. It stops at the first mismatch and always returns 0, whether the data matched
     ''' or not.
     ''' </summary>
-    Private Function thisdataiscompare(ByRef aaa As UInt32)
+    Private Function thisdataiscompare(ByRef byteCount As UInt32)
         Dim ReadBuffer(255) As Byte
-        Dim ReadBuffer2(aaa - 1) As Byte
-        Dim ckej As UInt32 = 0
+        Dim ReadBuffer2(byteCount - 1) As Byte
+        Dim offset As UInt32 = 0
         Dim PrecentageStatus As Byte = 0
         Dim ii As UInt16 = 0
-        ' Fixed at 512 blocks, whatever aaa is. The compare always covers the first 131072 bytes.
+        ' Fixed at 512 blocks, whatever byteCount is. The compare always covers the first 131072 bytes.
         ToolStripProgressBar1.Maximum = 512
         ToolStripProgressBar1.ForeColor = Color.Green
         PrintConsole(Messages.LogMessages.nacitamnaalgoritmusu & Now)
-        ' The block count is hard-coded here, unlike dataopentofilee, which derives it from aaa.
+        ' The block count is hard-coded here, unlike dataopentofilee, which derives it from byteCount.
         For ii = 0 To 512 - 1
             Application.DoEvents()
             ' Offset in dataopen where this block starts. It is 256 times the block index.
-            ckej = 256 * ii
+            offset = 256 * ii
             Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB6, ReadBuffer, ii, 0)
             ToolStripProgressBar1.Value = ii
             PrecentageStatus = (ii / 512) * 100
@@ -1011,9 +1011,9 @@ Partial Public Class MainForm
             ' as on every block.
             For j As Integer = 0 To 255
                 Application.DoEvents()
-                ' dataopen must reach index ckej + 255 for every block. If it holds fewer than
+                ' dataopen must reach index offset + 255 for every block. If it holds fewer than
                 ' 131072 bytes, this throws.
-                If (ReadBuffer(j) <> dataopen(ckej + j)) Then
+                If (ReadBuffer(j) <> dataopen(offset + j)) Then
                     ' Logs the block index, the position within the block, and the absolute
                     ' address in hex. For example, block 3, byte 16 prints address 310 (3 * 256 +
                     ' 16 = 784).
