@@ -131,7 +131,7 @@ Partial Public Class MainForm
             TalkToCPLD()
             Application.DoEvents()
 
-            PrintConsole("STATUS " & Hex(ReadStatusByte2()))
+            PrintConsole("STATUS " & Hex(ReadFlashStatus()))
         Else
             PrintConsole("ESPI ENABLE. " & "ID=" & Hex(recivedData(0)) & Hex(recivedData(1)) & Hex(recivedData(2)) & " device code: " & Hex(recivedData(3)))
             PrintConsole("ESPI enable bad code")
@@ -154,7 +154,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' The flash status register: command &amp;H05 with one byte in (&amp;H81), read back from &amp;H1A.
     ''' </summary>
-    Private Function ReadStatusByte2() As Byte
+    Private Function ReadFlashStatus() As Byte
         Dim recivedData As Byte() = New Byte(44) {}
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, New Byte() {&H0, &HB, &H16, &H0, &HFF, &H0, &H0, &HD, &H5, &H0, &H0, &H0, &H2, &H9, &H3, &H0, &H0, &H0, _
                                                                    &H0, &HB, &H1E, &H0, &HFF, &H0, &H0, &HD, &H81, &H0, &H0, &H0, &H2, &H9, &H3, &H0, &H0, &H0, _

@@ -285,7 +285,7 @@ Partial Public Class MainForm
     ''' or wait, so a caller that needs the device ready has to call it again until the byte says
     ''' so.
     ''' </summary>
-    Private Function WaitReady() As Byte
+    Private Function ReadDeviceStatus() As Byte
         ' The reply buffer has 150 bytes, and index 131 is the one returned. Shrinking it below
         ' 132 elements makes the return line throw.
         Dim ReadBuffer(149) As Byte

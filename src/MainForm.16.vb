@@ -508,7 +508,7 @@ Partial Public Class MainForm
         ToolStripProgressBar1.ForeColor = Color.Green
 
         ' The device must report 17 before anything is written.
-        If WaitReady() <> 17 Then
+        If ReadDeviceStatus() <> 17 Then
             PrintConsole(Resources2.StringTable.GetString(33206))
             Exit Sub
         End If
