@@ -93,9 +93,8 @@ Partial Public Class MainForm
         ' Only a first reply byte of &H1F counts as success; any other value leaves every button
         ' unchanged.
         If recivedData(0) = &H1F Then
-            ' Hex does not pad and the ID bytes have no separator, so bytes 1F, 0, 5 print as
-            ' "1F05", the same text as 1F, 5, 0 would not give but 1F, 0, 5 and 1F, 5 with a short
-            ' third byte can collide.
+            ' Hex does not pad and the ID bytes have no separator, so different IDs can print
+            ' alike: 1F, 1, 15 and 1F, 11, 5 both print as "1F115".
             PrintConsole("ESPI ENABLE. " & "ID=" & Hex(recivedData(0)) & Hex(recivedData(1)) & Hex(recivedData(2)) & " device code: " & Hex(recivedData(3)))
             PrintConsole("")
 
