@@ -6,7 +6,6 @@ Partial Public Class MainForm
     ''' bytes must stay in this order and at these positions.
     ''' </summary>
     Private Sub TalkToCPLD()
-        Dim ReadBuffer(219) As Byte
         ' The bound 263 gives 264 elements and matches the last index set below. If entries are
         ' added past it, the array throws. If the bound grows without new entries, the extra
         ' elements stay zero.
