@@ -93,9 +93,8 @@ Partial Public Class MainForm
         ' Only a first reply byte of &H1F counts as success; any other value leaves every button
         ' unchanged.
         If recivedData(0) = &H1F Then
-            ' Hex does not pad and the ID bytes have no separator, so bytes 1F, 0, 5 print as
-            ' "1F05", the same text as 1F, 5, 0 would not give but 1F, 0, 5 and 1F, 5 with a short
-            ' third byte can collide.
+            ' Hex does not pad and the ID bytes have no separator, so different IDs can print
+            ' alike: 1F, 1, 15 and 1F, 11, 5 both print as "1F115".
             PrintConsole("ESPI ENABLE. " & "ID=" & Hex(recivedData(0)) & Hex(recivedData(1)) & Hex(recivedData(2)) & " device code: " & Hex(recivedData(3)))
             PrintConsole("")
 
@@ -131,7 +130,7 @@ Partial Public Class MainForm
             TalkToCPLD()
             Application.DoEvents()
 
-            PrintConsole("STATUS " & Hex(ReadStatusByte2()))
+            PrintConsole("STATUS " & Hex(ReadFlashStatus()))
         Else
             PrintConsole("ESPI ENABLE. " & "ID=" & Hex(recivedData(0)) & Hex(recivedData(1)) & Hex(recivedData(2)) & " device code: " & Hex(recivedData(3)))
             PrintConsole("ESPI enable bad code")
@@ -154,7 +153,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' The flash status register: command &amp;H05 with one byte in (&amp;H81), read back from &amp;H1A.
     ''' </summary>
-    Private Function ReadStatusByte2() As Byte
+    Private Function ReadFlashStatus() As Byte
         Dim recivedData As Byte() = New Byte(44) {}
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB1, New Byte() {&H0, &HB, &H16, &H0, &HFF, &H0, &H0, &HD, &H5, &H0, &H0, &H0, &H2, &H9, &H3, &H0, &H0, &H0, _
                                                                    &H0, &HB, &H1E, &H0, &HFF, &H0, &H0, &HD, &H81, &H0, &H0, &H0, &H2, &H9, &H3, &H0, &H0, &H0, _
