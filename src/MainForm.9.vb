@@ -166,7 +166,7 @@ Partial Public Class MainForm
                 Return ByteBuffer
             End Using
         Catch ex As Exception
-            ' On any failure the message is left in TextError and the function returns Nothing, so
+            ' On any failure the message is left in LastError and the function returns Nothing, so
             ' callers must check for Nothing.
             Timing.HexFileTools.LastError = ex.Message
         End Try
