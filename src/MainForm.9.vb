@@ -280,7 +280,7 @@ Partial Public Class MainForm
         Dim address As UInt32 = 0
         Dim CountP As Byte = 0
         Dim rig As Byte = 0
-        Dim data As Byte = 0
+        Dim percent As Byte = 0
         ' CheckBox6 decides where erasing starts: address 0 or 4096.
         If (CheckBox6.Checked) Then
             address = 0
@@ -309,8 +309,8 @@ Partial Public Class MainForm
             Write_REG_MEC(16726276, address)
             address = address + 2048
             ToolStripProgressBar1.Value = ij
-            data = (ij / CountP) * 100
-            ToolStripStatusLabel1.Text = data & Resources2.StringTable.GetString(27086)
+            percent = (ij / CountP) * 100
+            ToolStripStatusLabel1.Text = percent & Resources2.StringTable.GetString(27086)
             ' Keeps each step at least 120 ms while still pumping UI messages.
             While stopwatch.Elapsed.Milliseconds < 120
                 Application.DoEvents()
@@ -337,12 +337,12 @@ EraseEnd:
         Dim countp As UInt16
         Dim rig As Byte = 0
         Dim i As UInt32 = 0
-        Dim lg As Byte
+        Dim percent As Byte
         Dim status As UInt32
         Dim stopwatch = New Stopwatch()
         ReDim datafirm(255)
         countp = 0
-        Dim dataout As Byte = 0
+        Dim firstPage As Byte = 0
 
         ' The status register is read and its value written back before programming starts.
         status = Read_REG_MEC(16726284, 255)
@@ -350,12 +350,12 @@ EraseEnd:
         ' Start page 0 or 16. Page 16 times 256 bytes is 4096, the same start address the erase
         ' uses.
         If (CheckBox6.Checked) Then
-            dataout = 0
+            firstPage = 0
             countp = page
             Write_REG_MEC(16726280, 262)
             Write_REG_MEC(16726276, 0)
         Else
-            dataout = 16
+            firstPage = 16
             countp = page
             Write_REG_MEC(16726280, 262)
             Write_REG_MEC(16726276, 4096)
@@ -373,7 +373,7 @@ EraseEnd:
         ToolStripProgressBar1.Maximum = countp
 
         PrintConsole(Resources2.StringTable.GetString(28054) & Now)
-        For i = dataout To countp
+        For i = firstPage To countp
             Application.DoEvents()
             stopwatch.Reset()
             stopwatch.Start()
@@ -385,8 +385,8 @@ EraseEnd:
             Core.AppGlobals.SpiTransfer.USB_Setup_Write(155, datafirm, 0, 0)
 
             ToolStripProgressBar1.Value = i
-            lg = (i / countp) * 100
-            ToolStripStatusLabel1.Text = lg & Resources2.StringTable.GetString(27086)
+            percent = (i / countp) * 100
+            ToolStripStatusLabel1.Text = percent & Resources2.StringTable.GetString(27086)
             ' Keeps each page at least 80 ms while still pumping UI messages.
             While stopwatch.Elapsed.Milliseconds < 80
                 Application.DoEvents()
@@ -429,20 +429,20 @@ WriteEnd:
     Public Function BlanckCheck_MEC1609(ByVal page As UInt32) As Byte
         Dim address As UInt32
         Dim i As UInt32 = 0
-        Dim dataout As Byte = 0
+        Dim firstPage As Byte = 0
         Dim countp As UInt16 = 0
         Dim rig As Integer
-        Dim lg As Byte = 0
+        Dim percent As Byte = 0
         Dim data() As Byte = New Byte(255) {}
 
         ' Blank check uses mode 261, with start value 1 or 4097 matching start page 0 or 16.
         Write_REG_MEC(16726280, 261)
         If (CheckBox6.Checked) Then
-            dataout = 0
+            firstPage = 0
             countp = page
             Write_REG_MEC(16726276, 1)
         Else
-            dataout = 16
+            firstPage = 16
             countp = page
             Write_REG_MEC(16726276, 4097)
         End If
@@ -455,14 +455,14 @@ WriteEnd:
         ToolStripProgressBar1.Maximum = countp
         ToolStripProgressBar1.ForeColor = Color.Green
         PrintConsole(Resources2.StringTable.GetString(31962) & Now)
-        For i = dataout To countp
+        For i = firstPage To countp
             Application.DoEvents()
             address = 256 * i
             ' Each read on request 154 fills one 256-byte page.
             Core.AppGlobals.SpiTransfer.USB_Setup_Read(154, data, 0, 0)
             ToolStripProgressBar1.Value = i
-            lg = (i / countp) * 100
-            ToolStripStatusLabel1.Text = lg & Resources2.StringTable.GetString(27086)
+            percent = (i / countp) * 100
+            ToolStripStatusLabel1.Text = percent & Resources2.StringTable.GetString(27086)
 
             For rig = 0 To 255
                 Application.DoEvents()
@@ -492,9 +492,9 @@ BlankCheckEnd:
     Public Function Verify_MEC1609(ByVal page As UInt32) As Byte
         Dim address As UInt32
         Dim countp As UInt16 = page
-        Dim dataout As Byte = 0
+        Dim firstPage As Byte = 0
         Dim i As UInt32 = 0
-        Dim lg As Byte = 0
+        Dim percent As Byte = 0
         Dim data() As Byte = New Byte(255) {}
         Dim fadata() As Byte = New Byte(3) {}
         fadata(0) = 0
@@ -502,12 +502,12 @@ BlankCheckEnd:
         fadata(2) = 255
         fadata(3) = 0
         If (CheckBox6.Checked) Then
-            dataout = 0
+            firstPage = 0
             countp = page
             Write_REG_MEC(16726280, 261)
             Write_REG_MEC(16726276, 1)
         Else
-            dataout = 16
+            firstPage = 16
             countp = page
             Write_REG_MEC(16726280, 261)
             Write_REG_MEC(16726276, 4097)
@@ -526,13 +526,13 @@ BlankCheckEnd:
         ToolStripProgressBar1.Maximum = countp
         ToolStripProgressBar1.ForeColor = Color.Green
         PrintConsole(Resources2.StringTable.GetString(28684) & Now)
-        For i = dataout To countp
+        For i = firstPage To countp
             Application.DoEvents()
             address = 256 * i
             Core.AppGlobals.SpiTransfer.USB_Setup_Read(154, data, 0, 0)
             ToolStripProgressBar1.Value = i
-            lg = (i / countp) * 100
-            ToolStripStatusLabel1.Text = lg & Resources2.StringTable.GetString(27086)
+            percent = (i / countp) * 100
+            ToolStripStatusLabel1.Text = percent & Resources2.StringTable.GetString(27086)
 
             For ks As Integer = 0 To 255
                 Application.DoEvents()
@@ -561,9 +561,9 @@ VerifyEnd:
     End Function
     Public Function Read_MEC1609(ByVal page As UInt32) As Byte()
         Dim i As UInt32 = 0
-        Dim dataout As Byte = 0
+        Dim firstPage As Byte = 0
         Dim countp As UInt16 = page
-        Dim lg As Byte = 0
+        Dim percent As Byte = 0
         Dim data() As Byte = New Byte(255) {}
         ' Read uses mode 261 and the page window of the blank check: start 1 or 4097, 8 extra pages
         ' at 262145 with CheckBox3. Page i lands at 256 * i, so pages below 16 stay 0 from 4097.
@@ -571,7 +571,7 @@ VerifyEnd:
         If (CheckBox6.Checked) Then
             Write_REG_MEC(16726276, 1)
         Else
-            dataout = 16
+            firstPage = 16
             Write_REG_MEC(16726276, 4097)
         End If
         If (CheckBox3.Checked) Then
@@ -582,13 +582,13 @@ VerifyEnd:
         ToolStripProgressBar1.Maximum = countp
         ToolStripProgressBar1.ForeColor = Color.Green
         PrintConsole(Messages.LogMessages.OperationStart & Now)
-        For i = dataout To countp
+        For i = firstPage To countp
             Application.DoEvents()
             Core.AppGlobals.SpiTransfer.USB_Setup_Read(154, data, 0, 0)
             Array.Copy(data, 0, dataread, 256 * i, 256)
             ToolStripProgressBar1.Value = i
-            lg = (i / countp) * 100
-            ToolStripStatusLabel1.Text = lg & Resources2.StringTable.GetString(27086)
+            percent = (i / countp) * 100
+            ToolStripStatusLabel1.Text = percent & Resources2.StringTable.GetString(27086)
             If (CheckBox3.Checked) Then
                 If (i = page) Then
                     Write_REG_MEC(16726280, 256)
