@@ -178,23 +178,23 @@ Partial Public Class MainForm
         If Not System.IO.Directory.Exists(Application.StartupPath + Resources2.StringTable.GetString(5678)) Then
             System.IO.Directory.CreateDirectory(Application.StartupPath + Resources2.StringTable.GetString(5678))
             PrintConsole(Resources2.StringTable.GetString(31494))
-            Dim przn As Integer
+            Dim recordStart As Integer
             Dim NAME As String = ""
 
             NAME = Application.StartupPath + Resources2.StringTable.GetString(31538)
             Core.AppGlobals.GetFileApi().readfilebin(NAME, oldbase)
-            Dim lsta As Integer = 0
-            przn = 0
+            Dim recordCount As Integer = 0
+            recordStart = 0
             Dim D As String = ""
 
             ' The old database is a run of 101-byte records. Each record goes to its own file.
-            lsta = oldbase.Length \ 101
-            For jd As Integer = 0 To lsta - 1
+            recordCount = oldbase.Length \ 101
+            For jd As Integer = 0 To recordCount - 1
                 ' Start of record jd, e.g. jd = 2 starts at byte 202.
-                przn = jd * 101
+                recordStart = jd * 101
 
                 For ks As Integer = 0 To 100
-                    newbase(ks) = oldbase(ks + przn)
+                    newbase(ks) = oldbase(ks + recordStart)
                 Next
                 ' The file name gets 15 random letters, so each record becomes a separate file.
                 NAME = Application.StartupPath + Resources2.StringTable.GetString(4872) + Timing.HexFileTools.GenerateRandomLetters(15) + Resources2.StringTable.GetString(4896)
