@@ -47,8 +47,7 @@ Partial Public Class MainForm
         PrintConsole(server.Length)
         ' One name for each whole 77-character line of the listing.
         ReDim fileserver(server.Length \ 77 - 1)
-        Dim counter As Double = 0
-        For index As Double = counter To server.Length / 77 - 1
+        For index As Double = 0 To server.Length / 77 - 1
             fileserver(index) = New String(server.ToCharArray(index * 77 + 56, 20))
             PrintConsole(fileserver(index))
         Next
