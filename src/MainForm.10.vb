@@ -150,13 +150,13 @@ Partial Public Class MainForm
         Dim register_high(32 - 1) As Byte
         Dim register_mem(12 - 1) As Byte
 
-        Dim temp_reg1 As Byte
-        Dim temp_reg2 As Byte
-        Dim temp_reg3 As Byte
+        Dim id_high As Byte
+        Dim id_low As Byte
+        Dim report_byte As Byte
 
-        temp_reg1 = 0
-        temp_reg2 = 0
-        temp_reg3 = 0
+        id_high = 0
+        id_low = 0
+        report_byte = 0
 
         Dim valid(1 - 1) As Byte
         Dim data_write1(1 - 1) As Byte
@@ -166,21 +166,21 @@ Partial Public Class MainForm
         ' Three single-byte reads with values 0, 1 and 2 give the two ID bytes and the report
         ' byte. Only the first byte picks the branch.
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HA1, valid, 0, 0)
-        temp_reg1 = valid(0)
+        id_high = valid(0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HA1, valid, 1, 0)
-        temp_reg2 = valid(0)
+        id_low = valid(0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HA1, valid, 2, 0)
-        temp_reg3 = valid(0)
+        report_byte = valid(0)
         ' Each detection starts with no 8580 found.
         IsIte8580 = False
 
-        If (temp_reg1 = &H18) Then
+        If (id_high = &H18) Then
 
-            If (temp_reg2 = &H87) Then
+            If (id_low = &H87) Then
             End If
 
-            PrintConsole("ID    HI:" & Hex(temp_reg1) & Hex(temp_reg2))
-            PrintConsole("Report:" & Hex(temp_reg3))
+            PrintConsole("ID    HI:" & Hex(id_high) & Hex(id_low))
+            PrintConsole("Report:" & Hex(report_byte))
             PrintConsole("Support ITE8580")
             Button8.Enabled = True
             Button9.Enabled = True
@@ -214,15 +214,15 @@ Partial Public Class MainForm
             PrintConsole("SN    HI:" & Hex(data_id(0)) & Hex(data_id(1)) & Hex(data_id(2)))
 
         ' Buttons 8 to 12 are enabled only for these first bytes or for &H18 above.
-        ElseIf (temp_reg1 = &H85 Or temp_reg1 = &H89 Or temp_reg1 = &H88 Or temp_reg1 = &H83) Then
+        ElseIf (id_high = &H85 Or id_high = &H89 Or id_high = &H88 Or id_high = &H83) Then
 
-            If (temp_reg2 = &H80 Or temp_reg2 = &H87 Or temp_reg2 = &H47) Then
+            If (id_low = &H80 Or id_low = &H87 Or id_low = &H47) Then
                 IsIte8580 = True
             End If
 
 
-            PrintConsole("ID    HI:" & Hex(temp_reg1) & Hex(temp_reg2))
-            PrintConsole("Report:" & Hex(temp_reg3))
+            PrintConsole("ID    HI:" & Hex(id_high) & Hex(id_low))
+            PrintConsole("Report:" & Hex(report_byte))
 
             PrintConsole("Support ITE8580")
 
