@@ -301,7 +301,7 @@ Partial Public Class MainForm
         Dim dataext(size - 1) As Byte
         ' An upper bound of &HFF gives 256 elements, one full block per read.
         Dim register_mem(&HFF) As Byte
-        Dim var_tmp As New UInteger
+        Dim offset As New UInteger
         Dim adress_mem(4 - 1) As Byte
         Dim count As Byte
         Dim i As UInt16
@@ -353,12 +353,12 @@ Partial Public Class MainForm
             ' DoEvents repaints the status bar. It also handles clicks, so other handlers on this
             ' form can run between blocks.
             Application.DoEvents()
-            var_tmp = i * 256
+            offset = i * 256
             ' No address is sent inside the loop. Block i lands at i * 256 only because each read
             ' continues where the previous one stopped.
             Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HA2, register_mem, 0, 0)
 
-            Array.Copy(register_mem, 0, dataext, var_tmp, 256)
+            Array.Copy(register_mem, 0, dataext, offset, 256)
             ToolStripProgressBar1.Value = CInt(i / ((size / 256) - 1) * 100)
             count = CInt(i / ((size / 256) - 1) * 100)
             ToolStripStatusLabel1.Text = count & Messages.LogMessages.T_BytCount
@@ -376,7 +376,7 @@ Partial Public Class MainForm
 
 
     Public Function EraseITEint()
-        Dim var_tmp As Long
+        Dim address As Long
         Dim Addr_Middle As Byte
         Dim Addr_Finish As Byte
         Dim valid(1 - 1) As Byte
@@ -396,9 +396,9 @@ Partial Public Class MainForm
             ' Each pass covers 1 KiB, so 128 passes cover &H20000 bytes, the same size WriteITEint
             ' writes. For example, j = 100 gives &H19000: Addr_Finish is &H01, Addr_Middle is
             ' &H90, and the low byte goes out as 0.
-            var_tmp = j * 1024
-            Addr_Middle = ((var_tmp) / 256) And &HFF
-            Addr_Finish = (var_tmp) >> 16
+            address = j * 1024
+            Addr_Middle = ((address) / 256) And &HFF
+            Addr_Finish = (address) >> 16
             Application.DoEvents()
 
             valid(0) = &HFE
@@ -522,8 +522,8 @@ exits:
         Dim datapage(256 - 1) As Byte
         Dim dataextmassiv(256 + 3 - 1) As Byte
         Dim datasize As New UInteger
-        Dim Var_tmp As New UInt16
-        Dim Var_tmp2 As New UInteger
+        Dim block As New UInt16
+        Dim offset As New UInteger
         Dim valid(1 - 1) As Byte
         Dim count As Byte
         count = 0
@@ -542,14 +542,14 @@ exits:
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA3, dataextmassiv, 5, 0)
         PrintConsole(Messages.LogMessages.T_TimeStartWriteITE & Now())
         ' Block 0 has already been sent, so the loop runs from 1 to 511.
-        For Var_tmp = 1 To CInt((datasize / 256) - 1)
+        For block = 1 To CInt((datasize / 256) - 1)
 
             Application.DoEvents()
-            Var_tmp2 = 256 * Var_tmp
-            Array.Copy(dataopen, Var_tmp2, dataext, 0, 256)
+            offset = 256 * block
+            Array.Copy(dataopen, offset, dataext, 0, 256)
             Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA3, dataext, 0, 0)
-            ToolStripProgressBar1.Value = CInt(Var_tmp / ((CInt(datasize / 256)) - 1) * 100)
-            count = CInt(Var_tmp / ((CInt(datasize / 256)) - 1) * 100)
+            ToolStripProgressBar1.Value = CInt(block / ((CInt(datasize / 256)) - 1) * 100)
+            count = CInt(block / ((CInt(datasize / 256)) - 1) * 100)
             ToolStripStatusLabel1.Text = count & Messages.LogMessages.T_BytCount
 
         Next
