@@ -303,12 +303,12 @@ Partial Public Class MainForm
         Dim register_mem(&HFF) As Byte
         Dim offset As New UInteger
         Dim adress_mem(4 - 1) As Byte
-        Dim count As Byte
+        Dim percent As Byte
         Dim i As UInt16
 
         Dim data_write1(1 - 1) As Byte
 
-        count = 0
+        percent = 0
         i = 0
 
 
@@ -360,8 +360,8 @@ Partial Public Class MainForm
 
             Array.Copy(register_mem, 0, dataext, offset, 256)
             ToolStripProgressBar1.Value = CInt(i / ((size / 256) - 1) * 100)
-            count = CInt(i / ((size / 256) - 1) * 100)
-            ToolStripStatusLabel1.Text = count & Messages.LogMessages.T_BytCount
+            percent = CInt(i / ((size / 256) - 1) * 100)
+            ToolStripStatusLabel1.Text = percent & Messages.LogMessages.T_BytCount
         Next
 
         PrintConsole(Messages.LogMessages.T_TimeEndReadITE & Now())
@@ -380,9 +380,9 @@ Partial Public Class MainForm
         Dim Addr_Middle As Byte
         Dim Addr_Finish As Byte
         Dim valid(1 - 1) As Byte
-        Dim count As Byte
+        Dim percent As Byte
 
-        count = 0
+        percent = 0
 
         PrintConsole(Messages.LogMessages.T_TimeStartEraseITE & Now())
         ToolStripProgressBar1.Maximum = 127
@@ -423,8 +423,8 @@ Partial Public Class MainForm
             valid(0) = &H0
             Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, valid, 8, 0)
             ToolStripProgressBar1.Value = j
-            count = CInt(j / 127 * 100)
-            ToolStripStatusLabel1.Text = count & Messages.LogMessages.T_BytCount
+            percent = CInt(j / 127 * 100)
+            ToolStripStatusLabel1.Text = percent & Messages.LogMessages.T_BytCount
         Next
 
         valid(0) = &HFE
@@ -452,10 +452,10 @@ Partial Public Class MainForm
 
     Public Function BlankCheckITEint()
         Dim count_blank As UInt16
-        Dim count As Byte
+        Dim percent As Byte
         Dim valid(1 - 1) As Byte
         Dim valid2(256 - 1) As Byte
-        count = 0
+        percent = 0
 
 
         ToolStripProgressBar1.Maximum = 511
@@ -489,8 +489,8 @@ Partial Public Class MainForm
             Application.DoEvents()
             Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HA2, valid2, 0, 0)
             ToolStripProgressBar1.Value = j
-            count = CInt(j / 511 * 100)
-            ToolStripStatusLabel1.Text = count & Messages.LogMessages.T_BytCount
+            percent = CInt(j / 511 * 100)
+            ToolStripStatusLabel1.Text = percent & Messages.LogMessages.T_BytCount
             For count_blank = 0 To 255
                 Application.DoEvents()
                 ' The first byte that is not &HFF stops the scan. Its address is j * 256 +
@@ -525,8 +525,8 @@ exits:
         Dim block As New UInt16
         Dim offset As New UInteger
         Dim valid(1 - 1) As Byte
-        Dim count As Byte
-        count = 0
+        Dim percent As Byte
+        percent = 0
 
         ToolStripProgressBar1.Maximum = 100
 
@@ -549,8 +549,8 @@ exits:
             Array.Copy(dataopen, offset, dataext, 0, 256)
             Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA3, dataext, 0, 0)
             ToolStripProgressBar1.Value = CInt(block / ((CInt(datasize / 256)) - 1) * 100)
-            count = CInt(block / ((CInt(datasize / 256)) - 1) * 100)
-            ToolStripStatusLabel1.Text = count & Messages.LogMessages.T_BytCount
+            percent = CInt(block / ((CInt(datasize / 256)) - 1) * 100)
+            ToolStripStatusLabel1.Text = percent & Messages.LogMessages.T_BytCount
 
         Next
 
@@ -593,7 +593,7 @@ exits:
         Dim dataext(size - 1) As Byte
         Dim register_mem(&HFF) As Byte
         Dim data_write1(1 - 1) As Byte
-        Dim count As Byte
+        Dim percent As Byte
 
         ToolStripProgressBar1.Maximum = 100
         ToolStripProgressBar1.ForeColor = Color.Green
@@ -617,9 +617,9 @@ exits:
             Application.DoEvents()
             Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HA2, register_mem, 0, 0)
             Array.Copy(register_mem, 0, dataext, i * 256, 256)
-            count = i / (size / 256 - 1) * 100
-            ToolStripProgressBar1.Value = count
-            ToolStripStatusLabel1.Text = count & Messages.LogMessages.T_BytCount
+            percent = i / (size / 256 - 1) * 100
+            ToolStripProgressBar1.Value = percent
+            ToolStripStatusLabel1.Text = percent & Messages.LogMessages.T_BytCount
         Next
         PrintConsole(Messages.LogMessages.T_TimeEndReadITE & Now())
         PrintConsole(Messages.LogMessages.T_OpertationOK)
