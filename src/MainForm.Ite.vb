@@ -150,13 +150,13 @@ Partial Public Class MainForm
         Dim register_high(32 - 1) As Byte
         Dim register_mem(12 - 1) As Byte
 
-        Dim temp_reg1 As Byte
-        Dim temp_reg2 As Byte
-        Dim temp_reg3 As Byte
+        Dim id_high As Byte
+        Dim id_low As Byte
+        Dim report_byte As Byte
 
-        temp_reg1 = 0
-        temp_reg2 = 0
-        temp_reg3 = 0
+        id_high = 0
+        id_low = 0
+        report_byte = 0
 
         Dim valid(1 - 1) As Byte
         Dim data_write1(1 - 1) As Byte
@@ -166,21 +166,21 @@ Partial Public Class MainForm
         ' Three single-byte reads with values 0, 1 and 2 give the two ID bytes and the report
         ' byte. Only the first byte picks the branch.
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HA1, valid, 0, 0)
-        temp_reg1 = valid(0)
+        id_high = valid(0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HA1, valid, 1, 0)
-        temp_reg2 = valid(0)
+        id_low = valid(0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HA1, valid, 2, 0)
-        temp_reg3 = valid(0)
+        report_byte = valid(0)
         ' Each detection starts with no 8580 found.
         IsIte8580 = False
 
-        If (temp_reg1 = &H18) Then
+        If (id_high = &H18) Then
 
-            If (temp_reg2 = &H87) Then
+            If (id_low = &H87) Then
             End If
 
-            PrintConsole("ID    HI:" & Hex(temp_reg1) & Hex(temp_reg2))
-            PrintConsole("Report:" & Hex(temp_reg3))
+            PrintConsole("ID    HI:" & Hex(id_high) & Hex(id_low))
+            PrintConsole("Report:" & Hex(report_byte))
             PrintConsole("Support ITE8580")
             Button8.Enabled = True
             Button9.Enabled = True
@@ -214,15 +214,15 @@ Partial Public Class MainForm
             PrintConsole("SN    HI:" & Hex(data_id(0)) & Hex(data_id(1)) & Hex(data_id(2)))
 
         ' Buttons 8 to 12 are enabled only for these first bytes or for &H18 above.
-        ElseIf (temp_reg1 = &H85 Or temp_reg1 = &H89 Or temp_reg1 = &H88 Or temp_reg1 = &H83) Then
+        ElseIf (id_high = &H85 Or id_high = &H89 Or id_high = &H88 Or id_high = &H83) Then
 
-            If (temp_reg2 = &H80 Or temp_reg2 = &H87 Or temp_reg2 = &H47) Then
+            If (id_low = &H80 Or id_low = &H87 Or id_low = &H47) Then
                 IsIte8580 = True
             End If
 
 
-            PrintConsole("ID    HI:" & Hex(temp_reg1) & Hex(temp_reg2))
-            PrintConsole("Report:" & Hex(temp_reg3))
+            PrintConsole("ID    HI:" & Hex(id_high) & Hex(id_low))
+            PrintConsole("Report:" & Hex(report_byte))
 
             PrintConsole("Support ITE8580")
 
@@ -301,14 +301,14 @@ Partial Public Class MainForm
         Dim dataext(size - 1) As Byte
         ' An upper bound of &HFF gives 256 elements, one full block per read.
         Dim register_mem(&HFF) As Byte
-        Dim var_tmp As New UInteger
+        Dim offset As New UInteger
         Dim adress_mem(4 - 1) As Byte
-        Dim count As Byte
+        Dim percent As Byte
         Dim i As UInt16
 
         Dim data_write1(1 - 1) As Byte
 
-        count = 0
+        percent = 0
         i = 0
 
 
@@ -353,15 +353,15 @@ Partial Public Class MainForm
             ' DoEvents repaints the status bar. It also handles clicks, so other handlers on this
             ' form can run between blocks.
             Application.DoEvents()
-            var_tmp = i * 256
+            offset = i * 256
             ' No address is sent inside the loop. Block i lands at i * 256 only because each read
             ' continues where the previous one stopped.
             Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HA2, register_mem, 0, 0)
 
-            Array.Copy(register_mem, 0, dataext, var_tmp, 256)
+            Array.Copy(register_mem, 0, dataext, offset, 256)
             ToolStripProgressBar1.Value = CInt(i / ((size / 256) - 1) * 100)
-            count = CInt(i / ((size / 256) - 1) * 100)
-            ToolStripStatusLabel1.Text = count & Messages.LogMessages.T_BytCount
+            percent = CInt(i / ((size / 256) - 1) * 100)
+            ToolStripStatusLabel1.Text = percent & Messages.LogMessages.T_BytCount
         Next
 
         PrintConsole(Messages.LogMessages.T_TimeEndReadITE & Now())
@@ -376,13 +376,13 @@ Partial Public Class MainForm
 
 
     Public Function EraseITEint()
-        Dim var_tmp As Long
+        Dim address As Long
         Dim Addr_Middle As Byte
         Dim Addr_Finish As Byte
         Dim valid(1 - 1) As Byte
-        Dim count As Byte
+        Dim percent As Byte
 
-        count = 0
+        percent = 0
 
         PrintConsole(Messages.LogMessages.T_TimeStartEraseITE & Now())
         ToolStripProgressBar1.Maximum = 127
@@ -396,9 +396,9 @@ Partial Public Class MainForm
             ' Each pass covers 1 KiB, so 128 passes cover &H20000 bytes, the same size WriteITEint
             ' writes. For example, j = 100 gives &H19000: Addr_Finish is &H01, Addr_Middle is
             ' &H90, and the low byte goes out as 0.
-            var_tmp = j * 1024
-            Addr_Middle = ((var_tmp) / 256) And &HFF
-            Addr_Finish = (var_tmp) >> 16
+            address = j * 1024
+            Addr_Middle = ((address) / 256) And &HFF
+            Addr_Finish = (address) >> 16
             Application.DoEvents()
 
             valid(0) = &HFE
@@ -423,8 +423,8 @@ Partial Public Class MainForm
             valid(0) = &H0
             Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA1, valid, 8, 0)
             ToolStripProgressBar1.Value = j
-            count = CInt(j / 127 * 100)
-            ToolStripStatusLabel1.Text = count & Messages.LogMessages.T_BytCount
+            percent = CInt(j / 127 * 100)
+            ToolStripStatusLabel1.Text = percent & Messages.LogMessages.T_BytCount
         Next
 
         valid(0) = &HFE
@@ -452,10 +452,10 @@ Partial Public Class MainForm
 
     Public Function BlankCheckITEint()
         Dim count_blank As UInt16
-        Dim count As Byte
+        Dim percent As Byte
         Dim valid(1 - 1) As Byte
         Dim valid2(256 - 1) As Byte
-        count = 0
+        percent = 0
 
 
         ToolStripProgressBar1.Maximum = 511
@@ -489,8 +489,8 @@ Partial Public Class MainForm
             Application.DoEvents()
             Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HA2, valid2, 0, 0)
             ToolStripProgressBar1.Value = j
-            count = CInt(j / 511 * 100)
-            ToolStripStatusLabel1.Text = count & Messages.LogMessages.T_BytCount
+            percent = CInt(j / 511 * 100)
+            ToolStripStatusLabel1.Text = percent & Messages.LogMessages.T_BytCount
             For count_blank = 0 To 255
                 Application.DoEvents()
                 ' The first byte that is not &HFF stops the scan. Its address is j * 256 +
@@ -522,11 +522,11 @@ exits:
         Dim datapage(256 - 1) As Byte
         Dim dataextmassiv(256 + 3 - 1) As Byte
         Dim datasize As New UInteger
-        Dim Var_tmp As New UInt16
-        Dim Var_tmp2 As New UInteger
+        Dim block As New UInt16
+        Dim offset As New UInteger
         Dim valid(1 - 1) As Byte
-        Dim count As Byte
-        count = 0
+        Dim percent As Byte
+        percent = 0
 
         ToolStripProgressBar1.Maximum = 100
 
@@ -542,15 +542,15 @@ exits:
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA3, dataextmassiv, 5, 0)
         PrintConsole(Messages.LogMessages.T_TimeStartWriteITE & Now())
         ' Block 0 has already been sent, so the loop runs from 1 to 511.
-        For Var_tmp = 1 To CInt((datasize / 256) - 1)
+        For block = 1 To CInt((datasize / 256) - 1)
 
             Application.DoEvents()
-            Var_tmp2 = 256 * Var_tmp
-            Array.Copy(dataopen, Var_tmp2, dataext, 0, 256)
+            offset = 256 * block
+            Array.Copy(dataopen, offset, dataext, 0, 256)
             Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HA3, dataext, 0, 0)
-            ToolStripProgressBar1.Value = CInt(Var_tmp / ((CInt(datasize / 256)) - 1) * 100)
-            count = CInt(Var_tmp / ((CInt(datasize / 256)) - 1) * 100)
-            ToolStripStatusLabel1.Text = count & Messages.LogMessages.T_BytCount
+            ToolStripProgressBar1.Value = CInt(block / ((CInt(datasize / 256)) - 1) * 100)
+            percent = CInt(block / ((CInt(datasize / 256)) - 1) * 100)
+            ToolStripStatusLabel1.Text = percent & Messages.LogMessages.T_BytCount
 
         Next
 
@@ -593,7 +593,7 @@ exits:
         Dim dataext(size - 1) As Byte
         Dim register_mem(&HFF) As Byte
         Dim data_write1(1 - 1) As Byte
-        Dim count As Byte
+        Dim percent As Byte
 
         ToolStripProgressBar1.Maximum = 100
         ToolStripProgressBar1.ForeColor = Color.Green
@@ -617,9 +617,9 @@ exits:
             Application.DoEvents()
             Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HA2, register_mem, 0, 0)
             Array.Copy(register_mem, 0, dataext, i * 256, 256)
-            count = i / (size / 256 - 1) * 100
-            ToolStripProgressBar1.Value = count
-            ToolStripStatusLabel1.Text = count & Messages.LogMessages.T_BytCount
+            percent = i / (size / 256 - 1) * 100
+            ToolStripProgressBar1.Value = percent
+            ToolStripStatusLabel1.Text = percent & Messages.LogMessages.T_BytCount
         Next
         PrintConsole(Messages.LogMessages.T_TimeEndReadITE & Now())
         PrintConsole(Messages.LogMessages.T_OpertationOK)
