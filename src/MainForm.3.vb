@@ -16,7 +16,7 @@ Partial Public Class MainForm
     Public SpiSize As Integer
     Public serial As Byte() = New Byte(31) {}
 
-    Private Sub Button8_Click(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button8.Click
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         If usbconnect Then
             Dim offset As Integer
             Dim len As Integer
@@ -161,7 +161,7 @@ Partial Public Class MainForm
     End Sub
 
     ' Finds the chip of the current mode and enables Read, Erase, Blank check, Write and Verify.
-    Private Sub Button13_Click(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button13.Click
+    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
         If usbconnect Then
             If ((ComboBox1.SelectedIndex = 0) And (RadioButton1.Checked)) Or ((ComboBox1.SelectedIndex = 0) And (RadioButton3.Checked)) Then
                 Dim tmp_buff(&H7F) As Byte
@@ -238,7 +238,7 @@ Partial Public Class MainForm
 
     ' Erases the chip of the current mode with the routine that WriteDeviceClick runs for its erase
     ' step.
-    Private Sub Button9_Click(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button9.Click
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         If usbconnect Then
             If ((ComboBox1.SelectedIndex = 0) And (RadioButton1.Checked)) Or ((ComboBox1.SelectedIndex = 0) And (RadioButton3.Checked)) Then
                 If connect9012 Then
@@ -294,7 +294,7 @@ Partial Public Class MainForm
     ''' (CheckBox2), write, optional verify (CheckBox4), with a 250 ms pause after each step. Only
     ''' the first branch stops on a failed blank check; the others write anyway.
     ''' </summary>
-    Private Sub WriteDeviceClick(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button11.Click
+    Private Sub WriteDeviceClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
         If usbconnect Then
             If ((ComboBox1.SelectedIndex = 0) And (RadioButton1.Checked)) Or ((ComboBox1.SelectedIndex = 0) And (RadioButton3.Checked)) Then
 
