@@ -28,10 +28,10 @@ Partial Public Class MainForm
             Dim tmp As String
             Dim tmp1 As String
             Dim err_count As Boolean
-            Dim chip_id As String
+            Dim logLine As String
             If ((ComboBox1.SelectedIndex = 0) And (RadioButton1.Checked)) Or ((ComboBox1.SelectedIndex = 0) And (RadioButton3.Checked)) Then
                 If connect9012 Then
-                    chip_id = 0
+                    logLine = 0
                     check = 0
                     Me.Text = "ÐžÐ¿ÐµÑ€Ð°Ñ†Ð¸Ñ Ñ Ð¤Ð°Ð¹Ð»Ð¾Ð¼"
                     ' 1024 blocks of &H80 bytes fill exactly &H20000 bytes (128 KiB).
@@ -45,8 +45,8 @@ Partial Public Class MainForm
                     offset = 0
                     i = 0
                     lenght = 0
-                    chip_id = Messages.LogMessages.Kb9012ReadStart + DateAndTime.Now
-                    PrintConsole(chip_id)
+                    logLine = Messages.LogMessages.Kb9012ReadStart + DateAndTime.Now
+                    PrintConsole(logLine)
 
                     ToolStripProgressBar1.Maximum = 1023
                     ToolStripProgressBar1.ForeColor = Color.Green
@@ -70,8 +70,8 @@ Partial Public Class MainForm
                         ToolStripStatusLabel1.Text = lab & "%  Ð—Ð°Ð³Ñ€ÑƒÐ·ÐºÐ° Ð¤Ð°Ð¹Ð»Ð° Ð²"
                     Next
 
-                    chip_id = Messages.LogMessages.Kb9012ReadEnd + DateAndTime.Now
-                    PrintConsole(chip_id)
+                    logLine = Messages.LogMessages.Kb9012ReadEnd + DateAndTime.Now
+                    PrintConsole(logLine)
                     PrintConsole(Messages.LogMessages.Kb9012ReadDone)
                     file_open = True
                     hex_viwer(dataopen, 0, 255)
@@ -320,7 +320,7 @@ Partial Public Class MainForm
                         End If
                         Dim tmp_buff As Byte()
                         Dim offset As Integer
-                        Dim chip_id As String
+                        Dim logLine As String
 
                         ReDim tmp_buff(&H7F)
                         Dim lab As Byte
@@ -329,8 +329,8 @@ Partial Public Class MainForm
 
                         ToolStripProgressBar1.Maximum = 1023
 
-                        chip_id = Resources2.StringTable.GetString(28054) + DateAndTime.Now
-                        PrintConsole(chip_id)
+                        logLine = Resources2.StringTable.GetString(28054) + DateAndTime.Now
+                        PrintConsole(logLine)
                         offset = 0
                         For i = &H0 To &H3FF
 
@@ -352,8 +352,8 @@ Partial Public Class MainForm
 
                         Next
 
-                        chip_id = Resources2.StringTable.GetString(28094) + DateAndTime.Now
-                        PrintConsole(chip_id)
+                        logLine = Resources2.StringTable.GetString(28094) + DateAndTime.Now
+                        PrintConsole(logLine)
                         PrintConsole(Resources2.StringTable.GetString(28130))
                         Application.DoEvents()
                         Thread.Sleep(250)
