@@ -339,8 +339,7 @@ Partial Public Class MainForm
 
                             ' Block i comes from byte &H80 * i of the file. For example, block 3
                             ' starts at 384.
-                            Dim offe_t = &H80 * i
-                            Array.Copy(dataopen, offe_t, tmp_buff, 0, &H80)
+                            Array.Copy(dataopen, &H80 * i, tmp_buff, 0, &H80)
                             ' The block index goes in as wValue, matching the read loop in
                             ' Button8_Click.
                             Core.AppGlobals.SpiTransfer.USB_Setup_Write(&H93, tmp_buff, i, 0)
