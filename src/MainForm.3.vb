@@ -242,7 +242,7 @@ Partial Public Class MainForm
         If usbconnect Then
             If ((ComboBox1.SelectedIndex = 0) And (RadioButton1.Checked)) Or ((ComboBox1.SelectedIndex = 0) And (RadioButton3.Checked)) Then
                 If connect9012 Then
-                    SweepWriteTest()
+                    EraseKB9012()
                 Else
                     PrintConsole(Messages.LogMessages.ChipNotConnected)
                 End If
@@ -304,7 +304,7 @@ Partial Public Class MainForm
                     If file_open = True Then
 
                         If CheckBox1.Checked Then
-                            SweepWriteTest()
+                            EraseKB9012()
                             Application.DoEvents()
                             Thread.Sleep(250)
                         End If

@@ -272,7 +272,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' KB9012 erase step of Write: &amp;H93 puts &amp;H00 (blank for this chip) into all 1024 blocks of &amp;H80 bytes.
     ''' </summary>
-    Public Sub SweepWriteTest()
+    Public Sub EraseKB9012()
         Dim ii As Integer
         Dim proc As Byte
         Dim databuffer(127) As Byte
