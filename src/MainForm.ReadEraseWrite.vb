@@ -16,7 +16,7 @@ Partial Public Class MainForm
     Public SpiSize As Integer
     Public serial As Byte() = New Byte(31) {}
 
-    Private Sub Button8_Click(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button8.Click
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         If usbconnect Then
             Dim offset As Integer
             Dim len As Integer
@@ -28,10 +28,10 @@ Partial Public Class MainForm
             Dim tmp As String
             Dim tmp1 As String
             Dim err_count As Boolean
-            Dim chip_id As String
+            Dim logLine As String
             If ((ComboBox1.SelectedIndex = 0) And (RadioButton1.Checked)) Or ((ComboBox1.SelectedIndex = 0) And (RadioButton3.Checked)) Then
                 If connect9012 Then
-                    chip_id = 0
+                    logLine = 0
                     check = 0
                     Me.Text = "ÐžÐ¿ÐµÑ€Ð°Ñ†Ð¸Ñ Ñ Ð¤Ð°Ð¹Ð»Ð¾Ð¼"
                     ' 1024 blocks of &H80 bytes fill exactly &H20000 bytes (128 KiB).
@@ -45,8 +45,8 @@ Partial Public Class MainForm
                     offset = 0
                     i = 0
                     lenght = 0
-                    chip_id = Messages.LogMessages.Kb9012ReadStart + DateAndTime.Now
-                    PrintConsole(chip_id)
+                    logLine = Messages.LogMessages.Kb9012ReadStart + DateAndTime.Now
+                    PrintConsole(logLine)
 
                     ToolStripProgressBar1.Maximum = 1023
                     ToolStripProgressBar1.ForeColor = Color.Green
@@ -70,8 +70,8 @@ Partial Public Class MainForm
                         ToolStripStatusLabel1.Text = lab & "%  Ð—Ð°Ð³Ñ€ÑƒÐ·ÐºÐ° Ð¤Ð°Ð¹Ð»Ð° Ð²"
                     Next
 
-                    chip_id = Messages.LogMessages.Kb9012ReadEnd + DateAndTime.Now
-                    PrintConsole(chip_id)
+                    logLine = Messages.LogMessages.Kb9012ReadEnd + DateAndTime.Now
+                    PrintConsole(logLine)
                     PrintConsole(Messages.LogMessages.Kb9012ReadDone)
                     file_open = True
                     hex_viwer(dataopen, 0, 255)
@@ -161,7 +161,7 @@ Partial Public Class MainForm
     End Sub
 
     ' Finds the chip of the current mode and enables Read, Erase, Blank check, Write and Verify.
-    Private Sub Button13_Click(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button13.Click
+    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
         If usbconnect Then
             If ((ComboBox1.SelectedIndex = 0) And (RadioButton1.Checked)) Or ((ComboBox1.SelectedIndex = 0) And (RadioButton3.Checked)) Then
                 Dim tmp_buff(&H7F) As Byte
@@ -238,11 +238,11 @@ Partial Public Class MainForm
 
     ' Erases the chip of the current mode with the routine that WriteDeviceClick runs for its erase
     ' step.
-    Private Sub Button9_Click(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button9.Click
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         If usbconnect Then
             If ((ComboBox1.SelectedIndex = 0) And (RadioButton1.Checked)) Or ((ComboBox1.SelectedIndex = 0) And (RadioButton3.Checked)) Then
                 If connect9012 Then
-                    SweepWriteTest()
+                    EraseKB9012()
                 Else
                     PrintConsole(Messages.LogMessages.ChipNotConnected)
                 End If
@@ -294,7 +294,7 @@ Partial Public Class MainForm
     ''' (CheckBox2), write, optional verify (CheckBox4), with a 250 ms pause after each step. Only
     ''' the first branch stops on a failed blank check; the others write anyway.
     ''' </summary>
-    Private Sub WriteDeviceClick(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button11.Click
+    Private Sub WriteDeviceClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
         If usbconnect Then
             If ((ComboBox1.SelectedIndex = 0) And (RadioButton1.Checked)) Or ((ComboBox1.SelectedIndex = 0) And (RadioButton3.Checked)) Then
 
@@ -304,7 +304,7 @@ Partial Public Class MainForm
                     If file_open = True Then
 
                         If CheckBox1.Checked Then
-                            SweepWriteTest()
+                            EraseKB9012()
                             Application.DoEvents()
                             Thread.Sleep(250)
                         End If
@@ -320,7 +320,7 @@ Partial Public Class MainForm
                         End If
                         Dim tmp_buff As Byte()
                         Dim offset As Integer
-                        Dim chip_id As String
+                        Dim logLine As String
 
                         ReDim tmp_buff(&H7F)
                         Dim lab As Byte
@@ -329,8 +329,8 @@ Partial Public Class MainForm
 
                         ToolStripProgressBar1.Maximum = 1023
 
-                        chip_id = Resources2.StringTable.GetString(28054) + DateAndTime.Now
-                        PrintConsole(chip_id)
+                        logLine = Resources2.StringTable.GetString(28054) + DateAndTime.Now
+                        PrintConsole(logLine)
                         offset = 0
                         For i = &H0 To &H3FF
 
@@ -339,8 +339,7 @@ Partial Public Class MainForm
 
                             ' Block i comes from byte &H80 * i of the file. For example, block 3
                             ' starts at 384.
-                            Dim offe_t = &H80 * i
-                            Array.Copy(dataopen, offe_t, tmp_buff, 0, &H80)
+                            Array.Copy(dataopen, &H80 * i, tmp_buff, 0, &H80)
                             ' The block index goes in as wValue, matching the read loop in
                             ' Button8_Click.
                             Core.AppGlobals.SpiTransfer.USB_Setup_Write(&H93, tmp_buff, i, 0)
@@ -352,8 +351,8 @@ Partial Public Class MainForm
 
                         Next
 
-                        chip_id = Resources2.StringTable.GetString(28094) + DateAndTime.Now
-                        PrintConsole(chip_id)
+                        logLine = Resources2.StringTable.GetString(28094) + DateAndTime.Now
+                        PrintConsole(logLine)
                         PrintConsole(Resources2.StringTable.GetString(28130))
                         Application.DoEvents()
                         Thread.Sleep(250)
