@@ -122,7 +122,7 @@ Partial Public Class MainForm
     End Sub
 
 
-    Private Sub OnLanguage1Click(ByVal e As Object, ByVal o As EventArgs) Handles EnglishToolStripMenuItem.Click
+    Private Sub OnLanguage1Click(ByVal sender As Object, ByVal e As EventArgs) Handles EnglishToolStripMenuItem.Click
         SetLanguage(1)
         Dim binWriter As BinaryWriter
         ' FileMode.Create replaces any earlier file. Application.StartupPath has no trailing
@@ -139,7 +139,7 @@ Partial Public Class MainForm
         fs.Close()
     End Sub
 
-    Private Sub OnLanguage0Click(ByVal e As Object, ByVal o As EventArgs) Handles РусскийToolStripMenuItem.Click
+    Private Sub OnLanguage0Click(ByVal sender As Object, ByVal e As EventArgs) Handles РусскийToolStripMenuItem.Click
         SetLanguage(0)
         Dim binWriter As BinaryWriter
         Dim fs As New FileStream(Application.StartupPath & StringTable.GetString(29936), FileMode.Create)
@@ -149,7 +149,7 @@ Partial Public Class MainForm
         fs.Close()
     End Sub
 
-    Private Sub OnLanguage2Click(ByVal e As Object, ByVal o As EventArgs) Handles PolishToolStripMenuItem.Click
+    Private Sub OnLanguage2Click(ByVal sender As Object, ByVal e As EventArgs) Handles PolishToolStripMenuItem.Click
         SetLanguage(2)
         Dim binWriter As BinaryWriter
         Dim fs As New FileStream(Application.StartupPath & StringTable.GetString(29936), FileMode.Create)
@@ -159,7 +159,7 @@ Partial Public Class MainForm
         fs.Close()
     End Sub
 
-    Private Sub OnLanguage3Click(ByVal e As Object, ByVal o As EventArgs) Handles العربيةToolStripMenuItem.Click
+    Private Sub OnLanguage3Click(ByVal sender As Object, ByVal e As EventArgs) Handles العربيةToolStripMenuItem.Click
         SetLanguage(3)
         Dim binWriter As BinaryWriter
         Dim fs As New FileStream(Application.StartupPath & StringTable.GetString(29936), FileMode.Create)
@@ -169,7 +169,7 @@ Partial Public Class MainForm
         fs.Close()
     End Sub
 
-    Private Sub OnLanguage4Click(ByVal e As Object, ByVal o As EventArgs) Handles РortuguêsToolStripMenuItem.Click
+    Private Sub OnLanguage4Click(ByVal sender As Object, ByVal e As EventArgs) Handles РortuguêsToolStripMenuItem.Click
         SetLanguage(4)
         Dim binWriter As BinaryWriter
         Dim fs As New FileStream(Application.StartupPath & StringTable.GetString(29936), FileMode.Create)
@@ -179,7 +179,7 @@ Partial Public Class MainForm
         fs.Close()
     End Sub
 
-    Private Sub OnLanguage5Click(ByVal e As Object, ByVal o As EventArgs) Handles فارسیToolStripMenuItem.Click
+    Private Sub OnLanguage5Click(ByVal sender As Object, ByVal e As EventArgs) Handles فارسیToolStripMenuItem.Click
         SetLanguage(5)
         Dim binWriter As BinaryWriter
         Dim fs As New FileStream(Application.StartupPath & StringTable.GetString(29936), FileMode.Create)

@@ -327,7 +327,7 @@ Partial Public Class MainForm
         hex_viwer(dataopen, 0, 255)
     End Sub
 
-    Private Sub EncryptBufferWithPassword(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub EncryptBufferWithPassword(ByVal sender As Object, ByVal e As EventArgs)
 
         ' InputBox returns an empty string when cancelled, and then nothing is encrypted.
         Dim text As String = InputBox(StringTable.GetString(30634), "", "")
@@ -392,7 +392,7 @@ Partial Public Class MainForm
         PrintConsole(count2(0))
     End Sub
 
-    Private Sub ReadSmallBlock(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub ReadSmallBlock(ByVal sender As Object, ByVal e As EventArgs)
         dataopen = New Byte(127) {}
         Dim cc(0) As Byte
         ' Reads a single block at value 0x5000, index 0x0100.
@@ -401,14 +401,14 @@ Partial Public Class MainForm
         PrintConsole(cc(0))
         hex_viwer(dataopen, 0, 255)
     End Sub
-    Private Sub ActivateSpiMode(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub ActivateSpiMode(ByVal sender As Object, ByVal e As EventArgs)
         AppGlobals.SpiTransfer.USB_Setup_Write_CMD(134, 1, 0)
 
     End Sub
-    Private Sub DeactivateSpiMode(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub DeactivateSpiMode(ByVal sender As Object, ByVal e As EventArgs)
         AppGlobals.SpiTransfer.USB_Setup_Write_CMD(134, 0, 0)
     End Sub
-    Private Sub WriteIdentifier(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub WriteIdentifier(ByVal sender As Object, ByVal e As EventArgs)
 
         dataopen = New Byte(9) {}
         ' Sends request 138 with two zero bytes at value 0x5000, index 10. It then reads 10 bytes
@@ -417,10 +417,10 @@ Partial Public Class MainForm
         AppGlobals.SpiTransfer.USB_Setup_Read(138, dataopen, 0, 0)
         PrintConsole(StringTable.GetString(7474))
     End Sub
-    Private Sub ResetDevice(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub ResetDevice(ByVal sender As Object, ByVal e As EventArgs)
         AppGlobals.SpiTransfer.USB_Setup_Write_CMD(139, 0, 0)
     End Sub
-    Private Sub ShowAddDeviceDialog(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub ShowAddDeviceDialog(ByVal sender As Object, ByVal e As EventArgs)
 
         ' The dialog opens only while a device is connected.
         If usbconnect = True Then
@@ -433,7 +433,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub ShowDeviceDialog(ByVal e As Object, ByVal o As EventArgs) Handles Button16.Click
+    Private Sub ShowDeviceDialog(ByVal sender As Object, ByVal e As EventArgs) Handles Button16.Click
         If usbconnect = True Then
 
             My.Forms.Registers.ShowDialog(Me)
@@ -443,7 +443,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub ShowLockDialog(ByVal e As Object, ByVal o As EventArgs) Handles Button37.Click
+    Private Sub ShowLockDialog(ByVal sender As Object, ByVal e As EventArgs) Handles Button37.Click
         If usbconnect = True Then
             My.Forms.StatusRegisterForm.ShowDialog(Me)
         Else
@@ -451,7 +451,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub ShowMfrc522Dialog(ByVal e As Object, ByVal o As EventArgs) Handles MFRC522ToolStripMenuItem.Click
+    Private Sub ShowMfrc522Dialog(ByVal sender As Object, ByVal e As EventArgs) Handles MFRC522ToolStripMenuItem.Click
         If usbconnect = True Then
             My.Forms.MFRC522.ShowDialog(Me)
         Else

@@ -83,7 +83,7 @@ Partial Public Class MainForm
     ''' Each flash command is framed by &amp;H81 1 and &amp;H81 2. &amp;H82 sends the opcode (0x05,
     ''' read status register), and &amp;H83 reads back the reply.
     ''' </summary>
-    Private Sub ReadSpiStatus(e As Object, o As EventArgs)
+    Private Sub ReadSpiStatus(sender As Object, e As EventArgs)
         Dim datereceive(0) As Byte
 
         AppGlobals.SpiTransfer.USB_Setup_Write_CMD(&H81, &H1, 0)
@@ -233,7 +233,7 @@ selesaidong:
 
     End Function
 
-    Private Sub OnRadioButton2Checked(e As Object, o As EventArgs) Handles RadioButton2.CheckedChanged
+    Private Sub OnRadioButton2Checked(sender As Object, e As EventArgs) Handles RadioButton2.CheckedChanged
         If RadioButton2.Checked Then
             PrintConsole("2130 board")
             Button13.Text = LogMessages.break
@@ -241,7 +241,7 @@ selesaidong:
 
     End Sub
 
-    Private Sub OnRadioButton1Checked(e As Object, o As EventArgs) Handles RadioButton1.CheckedChanged
+    Private Sub OnRadioButton1Checked(sender As Object, e As EventArgs) Handles RadioButton1.CheckedChanged
         If RadioButton1.Checked Then
             PrintConsole("2120 board")
             Button13.Text = LogMessages.spi_prog
@@ -254,7 +254,7 @@ selesaidong:
 
     End Sub
 
-    Private Sub EncryptDataOnClick(e As Object, o As EventArgs)
+    Private Sub EncryptDataOnClick(sender As Object, e As EventArgs)
 
         ' The file goes into FwBin, and the encryption below works on it.
         FwBin = HexFileTools.DownloadBytes("spi flash")
@@ -277,7 +277,7 @@ selesaidong:
 
     End Sub
 
-    Private Sub ReadAndDisplayData(e As Object, o As EventArgs)
+    Private Sub ReadAndDisplayData(sender As Object, e As EventArgs)
 
         dataopen = New Byte(255) {}
         For j = 0 To 0
@@ -347,7 +347,7 @@ selesaidong:
     ''' Runs the ISP sequence without the &amp;H8D check and logs every polled byte. It replaces
     ''' dataopen with one byte, discarding any loaded image.
     ''' </summary>
-    Private Sub ProbeIsp(e As Object, o As EventArgs)
+    Private Sub ProbeIsp(sender As Object, e As EventArgs)
         dataopen = New Byte(0) {}
         Dim cmd(0) As Byte
 
@@ -371,7 +371,7 @@ selesaidong:
 
     End Sub
 
-    Private Sub ReadIspStatus(e As Object, o As EventArgs)
+    Private Sub ReadIspStatus(sender As Object, e As EventArgs)
         dataopen = New Byte(0) {}
         AppGlobals.SpiTransfer.USB_Setup_Write(&H89, {&H90, &H0}, &H4A00, 0)
         AppGlobals.SpiTransfer.USB_Setup_Write(&H89, {&H90, &H0}, &H4A00, 0)
@@ -380,7 +380,7 @@ selesaidong:
         PrintConsole(dataopen(0))
     End Sub
 
-    Private Sub ReadFlagByte(e As Object, o As EventArgs)
+    Private Sub ReadFlagByte(sender As Object, e As EventArgs)
         dataopen = New Byte(0) {}
         AppGlobals.SpiTransfer.USB_Setup_Read(&H89, dataopen, &H4A90, 256)
         PrintConsole(dataopen(0))
@@ -390,7 +390,7 @@ selesaidong:
     ''' Each hex row holds 16 bytes, so &amp;H18000 bytes would give 6144 rows and a scroll maximum
     ''' of 6137.
     ''' </summary>
-    Private Sub LoadRtdData(e As Object, o As EventArgs)
+    Private Sub LoadRtdData(sender As Object, e As EventArgs)
         Dim scrollwindow As Integer = 0
         dataopen = readrtd2120(&H18000)
 
@@ -401,7 +401,7 @@ selesaidong:
 
     End Sub
 
-    Private Sub ReadCalibrationBytes(e As Object, o As EventArgs)
+    Private Sub ReadCalibrationBytes(sender As Object, e As EventArgs)
         dataopen = New Byte(0) {}
         AppGlobals.SpiTransfer.USB_Setup_Write(&H89, {&H90, &HC0}, &H4A00, 0)
         AppGlobals.SpiTransfer.USB_Setup_Write(&H89, {&H90, &H40}, &H4A00, 0)
@@ -416,7 +416,7 @@ selesaidong:
     ''' Writes whatever dataopen holds at this moment. The read and probe handlers replace it, and
     ''' EncryptDataOnClick replaces it with the encrypted file.
     ''' </summary>
-    Private Sub SaveRtdData(e As Object, o As EventArgs)
+    Private Sub SaveRtdData(sender As Object, e As EventArgs)
         WriteRTD2120(dataopen)
     End Sub
 End Class
