@@ -284,22 +284,22 @@ Partial Public Class MainForm
     ''' Reads 64 KiB into dataopen as 256 blocks of 256 bytes.
     ''' </summary>
     Public Sub Button2_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim pr_int2 As Byte = 0
+        Dim percent As Byte = 0
         dataopen = New Byte(65535) {}
         Dim data4(4) As Byte
         Dim buf_spi(1) As Byte
         Dim count2(0) As Byte
-        Dim buf_spi3 As UInt16 = 0
-        Dim buf_spi4 As UInt16 = 0
-        Dim ausc(1) As Byte
-        Dim ausc2(1) As Byte
-        Dim ausc9 As UInt16 = 0
-        Dim gjh(255) As Byte
+        Dim requestIndex As UInt16 = 0
+        Dim requestValue As UInt16 = 0
+        Dim indexBytes(1) As Byte
+        Dim valueBytes(1) As Byte
+        Dim blockAddress As UInt16 = 0
+        Dim blockData(255) As Byte
         PrintConsole(LogMessages.OperationStart + Now())
         ' The high byte of the request value is fixed at 80 and the high byte of the index at 2.
         ' The block address is split across their low bytes.
-        ausc2(1) = 80
-        ausc(1) = 2
+        valueBytes(1) = 80
+        indexBytes(1) = 2
         ToolStripProgressBar1.Maximum = 255
         ToolStripProgressBar1.ForeColor = Color.Green
         For i = 0 To 255
@@ -309,19 +309,19 @@ Partial Public Class MainForm
             ' Example: i = 3 gives address 0x0300, so the value is 0x5000 and the index is 0x0203.
             ' Both words stay below 0x8000, so the Int16 conversion cannot go negative. 256 * 255
             ' = 65280 still fits in UInt16.
-            ausc9 = 256 * i
-            buf_spi = BitConverter.GetBytes(ausc9)
-            ausc2(0) = buf_spi(0)
-            ausc(0) = buf_spi(1)
-            buf_spi4 = BitConverter.ToInt16(ausc2, 0)
-            buf_spi3 = BitConverter.ToInt16(ausc, 0)
-            AppGlobals.SpiTransfer.USB_Setup_Read(137, gjh, buf_spi4, buf_spi3)
-            Array.Copy(gjh, 0, dataopen, ausc9, 256)
+            blockAddress = 256 * i
+            buf_spi = BitConverter.GetBytes(blockAddress)
+            valueBytes(0) = buf_spi(0)
+            indexBytes(0) = buf_spi(1)
+            requestValue = BitConverter.ToInt16(valueBytes, 0)
+            requestIndex = BitConverter.ToInt16(indexBytes, 0)
+            AppGlobals.SpiTransfer.USB_Setup_Read(137, blockData, requestValue, requestIndex)
+            Array.Copy(blockData, 0, dataopen, blockAddress, 256)
             ToolStripProgressBar1.Value = i
             ' i / 255 is floating division, so the percentage runs from 0 to 100 and fits in a
             ' Byte.
-            pr_int2 = i / 255 * 100
-            ToolStripStatusLabel1.Text = CStr(pr_int2) + StringTable.GetString(27086)
+            percent = i / 255 * 100
+            ToolStripStatusLabel1.Text = CStr(percent) + StringTable.GetString(27086)
         Next
         PrintConsole(StringTable.GetString(30596) + Now())
         hex_viwer(dataopen, 0, 255)
@@ -353,36 +353,36 @@ Partial Public Class MainForm
     ''' </summary>
     Public Sub Button4_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim count2(0) As Byte
-        Dim readcount As UInt16 = 0
+        Dim blockAddress As UInt16 = 0
         Dim buf_spi(1) As Byte
         Dim pv3 As Byte = 0
         Dim pv4 As Byte = 0
         Dim ind2 As Short = 0
-        Dim qp(127) As Byte
+        Dim blockData(127) As Byte
         Dim ind3(0) As Byte
-        Dim buf_spi3 As UInt16 = 0
-        Dim buf_spi4 As UInt16 = 0
+        Dim requestIndex As UInt16 = 0
+        Dim requestValue As UInt16 = 0
         Dim ind As Byte = 0
-        Dim ausc(1) As Byte
-        Dim ausc2(1) As Byte
-        qp(0) = 127
+        Dim indexBytes(1) As Byte
+        Dim valueBytes(1) As Byte
+        blockData(0) = 127
         PrintConsole(LogMessages.OperationStart + Now())
-        ausc2(1) = 80
-        ausc(1) = 2
+        valueBytes(1) = 80
+        indexBytes(1) = 2
         ind = 128
         For i = 0 To 511
             System.Windows.Forms.Application.DoEvents()
             ' Uses the same address split as the 64 KiB read. Example: i = 3 gives address 384 =
             ' 0x0180, so the value is 0x5080 and the index is 0x0201. The maximum is 128 * 511 =
             ' 65408.
-            readcount = ind * i
-            buf_spi = BitConverter.GetBytes(readcount)
-            ausc2(0) = buf_spi(0)
-            ausc(0) = buf_spi(1)
-            buf_spi4 = BitConverter.ToInt16(ausc2, 0)
-            buf_spi3 = BitConverter.ToInt16(ausc, 0)
-            Array.Copy(dataopen, readcount, qp, 0, ind)
-            AppGlobals.SpiTransfer.USB_Setup_Write(137, qp, buf_spi4, buf_spi3)
+            blockAddress = ind * i
+            buf_spi = BitConverter.GetBytes(blockAddress)
+            valueBytes(0) = buf_spi(0)
+            indexBytes(0) = buf_spi(1)
+            requestValue = BitConverter.ToInt16(valueBytes, 0)
+            requestIndex = BitConverter.ToInt16(indexBytes, 0)
+            Array.Copy(dataopen, blockAddress, blockData, 0, ind)
+            AppGlobals.SpiTransfer.USB_Setup_Write(137, blockData, requestValue, requestIndex)
             ' Request 141 is read after every block, but only the byte from the last block is
             ' printed.
             AppGlobals.SpiTransfer.USB_Setup_Read(141, count2, 0, 0)
