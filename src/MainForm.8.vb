@@ -68,7 +68,7 @@ Partial Public Class MainForm
     Public Function WriteRTD2120(datawritertd As Byte()) As Byte
         Dim in_buf(0) As Byte
         Dim start_addr As Integer = 0
-        Dim checksum As Byte = 0
+        Dim percent As Byte = 0
         Dim data(255) As Byte
         Dim str As String = CStr(0)
 
@@ -131,8 +131,8 @@ Partial Public Class MainForm
 
             ToolStripProgressBar1.Value = start_bank
             ' The Double result is rounded into a Byte; bank 128 gives 33.42, shown as 33.
-            checksum = (start_bank / 383) * 100
-            ToolStripStatusLabel1.Text = checksum & StringTable.GetString(27086)
+            percent = (start_bank / 383) * 100
+            ToolStripStatusLabel1.Text = percent & StringTable.GetString(27086)
 
         Next
         ' After {&H90, &H60}, bank numbers 0..127 map to image offsets 65536..98303.
@@ -149,8 +149,8 @@ Partial Public Class MainForm
 
             SpiTransfer.USB_Setup_Write(&H89, data, &H4A94, 256)
             ToolStripProgressBar1.Value = k + 255
-            checksum = ((k + 255) / 383) * 100
-            ToolStripStatusLabel1.Text = checksum & StringTable.GetString(27086)
+            percent = ((k + 255) / 383) * 100
+            ToolStripStatusLabel1.Text = percent & StringTable.GetString(27086)
 
         Next
 
@@ -170,14 +170,14 @@ Partial Public Class MainForm
         Dim buff As Byte()
         Dim addr_high As Integer
         Dim i As Integer = 0
-        Dim checksum As Byte
+        Dim percent As Byte
         Dim verify_data As Byte()
         Dim str As String = CStr(0)
         Dim start_bank As Integer = 0
         verify_data = New Byte(98303) {}
         addr_high = 0
         Dim flag As Boolean = True
-        checksum = 0
+        percent = 0
         Dim bufs As String = ""
         Dim binaryData As Byte()
         Dim hex As String = ""
@@ -213,8 +213,8 @@ Partial Public Class MainForm
             Next
 
             ToolStripProgressBar1.Value = j
-            checksum = (j / 383) * 100
-            ToolStripStatusLabel1.Text = checksum & StringTable.GetString(27086)
+            percent = (j / 383) * 100
+            ToolStripStatusLabel1.Text = percent & StringTable.GetString(27086)
         Next
         ' The second 32 KiB is read in the {&H90, &H60} mapping and compared with image offset
         ' 65536 onward.
@@ -237,8 +237,8 @@ Partial Public Class MainForm
             Next
 
             ToolStripProgressBar1.Value = m + 255
-            checksum = ((m + 255) / 383) * 100
-            ToolStripStatusLabel1.Text = checksum & StringTable.GetString(27086)
+            percent = ((m + 255) / 383) * 100
+            ToolStripStatusLabel1.Text = percent & StringTable.GetString(27086)
         Next
 
         str = StringTable.GetString(28798) & Now
@@ -259,14 +259,14 @@ exitEVF:
         Dim blankCheck As Integer
         Dim addr_high As Integer
         Dim i As Integer = 0
-        Dim checksum As Byte
+        Dim percent As Byte
         Dim blank_check As Byte()
         Dim str As String = CStr(0)
         Dim start_bank As Integer = 0
         blank_check = New Byte(98303) {}
         addr_high = 0
         Dim flag As Boolean = True
-        checksum = 0
+        percent = 0
         Dim bufs As String = ""
         Dim binaryData As Byte()
         Dim hex As String = ""
@@ -296,8 +296,8 @@ exitEVF:
             Next
 
             ToolStripProgressBar1.Value = k
-            checksum = (k / 383) * 100
-            ToolStripStatusLabel1.Text = checksum & StringTable.GetString(27086)
+            percent = (k / 383) * 100
+            ToolStripStatusLabel1.Text = percent & StringTable.GetString(27086)
         Next
         SpiTransfer.USB_Setup_Write(&H89, New Byte() {&H90, &H60}, &H4A00, 0)
         For k = 0 To 127 Step 1
@@ -316,8 +316,8 @@ exitEVF:
             Next
 
             ToolStripProgressBar1.Value = k + 255
-            checksum = ((k + 255) / 383) * 100
-            ToolStripStatusLabel1.Text = checksum & StringTable.GetString(27086)
+            percent = ((k + 255) / 383) * 100
+            ToolStripStatusLabel1.Text = percent & StringTable.GetString(27086)
         Next
 
         str = LogMessages.BlankCheckDone & Now
@@ -333,7 +333,7 @@ exitBCH:
     ''' array. count_read_spi does not change what is read.
     ''' </summary>
     Public Function readrtd2120(count_read_spi As Integer) As Byte()
-        Dim timereadrtd As Byte
+        Dim percent As Byte
         Dim bankloop As Integer = 0
         Dim start_addr As Integer = 0
         Dim checksum As Byte = 0
@@ -365,8 +365,8 @@ exitBCH:
             ' Bank i fills readingdata(256*i) through readingdata(256*i+255).
             Array.Copy(buf_, 0, readingdata, addr_high, 256)
             ToolStripProgressBar1.Value = i
-            timereadrtd = (i / 383) * 100
-            ToolStripStatusLabel1.Text = timereadrtd & StringTable.GetString(27086)
+            percent = (i / 383) * 100
+            ToolStripStatusLabel1.Text = percent & StringTable.GetString(27086)
 
         Next
         SpiTransfer.USB_Setup_Write(&H89, New Byte() {&H90, &H60}, &H4A00, 0)
@@ -382,8 +382,8 @@ exitBCH:
             Array.Copy(buf_, 0, readingdata, addr_high + 65536, 256)
 
             ToolStripProgressBar1.Value = i + 255
-            timereadrtd = ((i + 255) / 383) * 100
-            ToolStripStatusLabel1.Text = timereadrtd & StringTable.GetString(27086)
+            percent = ((i + 255) / 383) * 100
+            ToolStripStatusLabel1.Text = percent & StringTable.GetString(27086)
         Next
         str = LogMessages.ReadDone & Now
         PrintConsole(str)
