@@ -21,7 +21,7 @@ Partial Public Class MainForm
     Sub WriteSpi(ByRef datawrite() As Byte, ByVal speed_spi As Byte, ByVal lenspisize As Integer)
 
         Dim datasend(3) As Byte
-        Dim datareceive(16383) As Byte
+        Dim datachunk(16383) As Byte
 
         Dim batasrv As Integer = 0
         Dim offset As Long
@@ -45,7 +45,7 @@ Partial Public Class MainForm
             Application.DoEvents()
             offset = 16384 * indexi
             Application.DoEvents()
-            Array.Copy(datawrite, offset, datareceive, 0, 16384)
+            Array.Copy(datawrite, offset, datachunk, 0, 16384)
 
             ' Each chunk advances the address by 64, so chunk 512 (byte offset 8 MB) reaches
             ' 32768. From there the &HFB byte is 1 and the address restarts from 0; for example,
@@ -61,7 +61,7 @@ Partial Public Class MainForm
 
             AppGlobals.SpiTransfer.USB_Setup_Write_CMD(&HF1, CUShort(indexii), 16384)
 
-            AppGlobals.SpiTransfer.WriteSpi(datareceive)
+            AppGlobals.SpiTransfer.WriteSpi(datachunk)
 
             ToolStripProgressBar1.Value = indexi
             ' The divisor is the last chunk index, taken as 1 when only one chunk is written.
