@@ -334,15 +334,13 @@ Partial Public Class MainForm
         If text = "" Then Return
 
         Try
-            Dim text3 As String = text
-            Dim encod As New Simple3Des(text3)
+            Dim encod As New Simple3Des(text)
 
             ' dataopen is replaced only after EncryptData returns. If anything throws, the
             ' message is shown and the buffer keeps its previous contents.
-            Dim ee() As Byte = encod.EncryptData(dataopen)
-            dataopen = ee
+            dataopen = encod.EncryptData(dataopen)
 
-            text3 = StringTable.GetString(30680)
+            text = StringTable.GetString(30680)
         Catch ex As Exception
             PrintConsole(ex.Message)
         End Try

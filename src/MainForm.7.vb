@@ -264,16 +264,12 @@ selesaidong:
         If FwBin Is Nothing Then Return
 
 
-        Dim dataenc As Byte()
-        Dim res As String
         Dim input As String
         input = InputBox("masukturunan", "", "")
         ' A cancelled prompt gives an empty string and encrypts nothing.
         If input = "" Then Return
-        res = input
-        Dim encryp2120 As New Simple3Des(res)
-        dataenc = encryp2120.EncryptData(FwBin)
-        dataopen = dataenc
+        Dim encryp2120 As New Simple3Des(input)
+        dataopen = encryp2120.EncryptData(FwBin)
 
     End Sub
 
