@@ -51,7 +51,7 @@ Partial Public Class ConfigForm
         Label47.Text = ""
     End Sub
 
-    Private Sub HandleFormLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox4.Enter
+    Private Sub GroupBox4_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox4.Enter
     End Sub
 
 End Class
