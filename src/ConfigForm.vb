@@ -243,7 +243,7 @@ Partial Public Class ConfigForm
         Me.TextBox1.Text = ""
         ' lenmb is the base offset for every field in the record, so resetting it to 0 moves where
         ' the next save writes them.
-        [lenmb] = 0
+        lenmb = 0
         Me.RadioButton1.Checked = True
     End Sub
 
