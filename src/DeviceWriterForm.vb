@@ -47,11 +47,11 @@ Public Class DeviceWriterForm
         Dim kmd As Byte = 0
         Dim k As Integer = 0
         Dim cursl As UInt16
-        Dim i() As Byte
+        Dim sendkb() As Byte
         Dim c As Byte = 0
         ReDim sendmba(31)
         ReDim sendmb(15)
-        ReDim i(11)
+        ReDim sendkb(11)
 
         Dim testtab(31) As Byte
 
@@ -117,44 +117,44 @@ Public Class DeviceWriterForm
             End If
 
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 7 Then 'ok keyb
-                ' Table i records the slot of each keyboard function. Codes 15 to 19 are stored
+                ' Table sendkb records the slot of each keyboard function. Codes 15 to 19 are stored
                 ' out of sequence, and an entry stays 0 when no key has that code.
-                i(0) = j
+                sendkb(0) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 8 Then
-                i(1) = j
+                sendkb(1) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 9 Then
-                i(2) = j
+                sendkb(2) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 10 Then
-                i(3) = j
+                sendkb(3) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 11 Then
-                i(4) = j
+                sendkb(4) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 12 Then
-                i(5) = j
+                sendkb(5) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 13 Then
-                i(6) = j
+                sendkb(6) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 14 Then
-                i(7) = j
+                sendkb(7) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 15 Then
-                i(11) = j
+                sendkb(11) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 16 Then
-                i(8) = j
+                sendkb(8) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 17 Then
-                i(10) = j
+                sendkb(10) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 18 Then
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 19 Then
-                i(9) = j
+                sendkb(9) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 20 Then
             End If
@@ -177,7 +177,7 @@ Public Class DeviceWriterForm
         ' only the key table is sent.
         If (mbbuffer(AppGlobals.StatusCode * 101 + 85) = 1) Then
             AppGlobals.SpiTransfer.USB_Setup_Write(&H95, sendmb, 0, 0)
-            AppGlobals.SpiTransfer.USB_Setup_Write(&HA0, i, 0, 0)
+            AppGlobals.SpiTransfer.USB_Setup_Write(&HA0, sendkb, 0, 0)
         Else
             AppGlobals.SpiTransfer.USB_Setup_Write(&H95, sendmb, 0, 0)
         End If
@@ -240,11 +240,11 @@ Public Class DeviceWriterForm
         Dim kmd As Byte = 0
         Dim k As Integer = 0
         Dim cursl As UInt16
-        Dim i() As Byte
+        Dim sendkb() As Byte
         Dim c As Byte = 0
         ReDim sendmba(31)
         ReDim sendmb(15)
-        ReDim i(11)
+        ReDim sendkb(11)
         Dim testtab(31) As Byte
 
         AppGlobals.IsDeviceBusy = True
@@ -298,42 +298,42 @@ Public Class DeviceWriterForm
             End If
 
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 7 Then 'ok keyb
-                i(0) = j
+                sendkb(0) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 8 Then
-                i(1) = j
+                sendkb(1) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 9 Then
-                i(2) = j
+                sendkb(2) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 10 Then
-                i(3) = j
+                sendkb(3) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 11 Then
-                i(4) = j
+                sendkb(4) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 12 Then
-                i(5) = j
+                sendkb(5) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 13 Then
-                i(6) = j
+                sendkb(6) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 14 Then
-                i(7) = j
+                sendkb(7) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 15 Then
-                i(11) = j
+                sendkb(11) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 16 Then
-                i(8) = j
+                sendkb(8) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 17 Then
-                i(10) = j
+                sendkb(10) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 18 Then
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 19 Then
-                i(9) = j
+                sendkb(9) = j
             End If
             If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 20 Then
             End If
@@ -351,7 +351,7 @@ Public Class DeviceWriterForm
 
         If (mbbuffer(AppGlobals.StatusCode * 101 + 85) = 1) Then
             AppGlobals.SpiTransfer.USB_Setup_Write(&H95, sendmb, 0, 0)
-            AppGlobals.SpiTransfer.USB_Setup_Write(&HA0, i, 0, 0)
+            AppGlobals.SpiTransfer.USB_Setup_Write(&HA0, sendkb, 0, 0)
         Else
             AppGlobals.SpiTransfer.USB_Setup_Write(&H95, sendmb, 0, 0)
         End If
