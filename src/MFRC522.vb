@@ -4,8 +4,7 @@ Public Class MFRC522
 
         Dim outdata(0) As Byte
         TextBox1.Text = Hex(REgreed(&H37))
-        Dim pp As Byte = &HEE
-        TextBox2.Text = Hex(pp)
+        TextBox2.Text = Hex(&HEE)
     End Sub
 
     '
