@@ -220,9 +220,9 @@ Public Class SPI_API
         ' (&H81) Or MODE_1 (&H4) Or LSB_FIRST (&H20) gives &HA5. An unspecified mode or order adds
         ' no bits.
         Dim sends As Short = clock Or If(mode = SPI_MODE.SPI_UNSPECIFIED, 0, mode) Or If(order = SPI_ORDER.SPI_UNSPECIFIED, 0, order)
-        Dim usbSetupPacketReadConfig As New UsbSetupPacket(&H40, &H8F, sends, 0S, 0S)
+        Dim usbSetupPacketWriteConfig As New UsbSetupPacket(&H40, &H8F, sends, 0S, 0S)
 
-        If MyUsbDevice.ControlTransfer(usbSetupPacketReadConfig, Nothing, 0, Length) Then
+        If MyUsbDevice.ControlTransfer(usbSetupPacketWriteConfig, Nothing, 0, Length) Then
             ' Successfully sent USB command
 
             ' Set the Frequency divisor
@@ -296,20 +296,20 @@ Public Class SPI_API
 
     Public Sub SlaveSelect_Enable()
 
-        Dim isError As Boolean
+        Dim isSuccess As Boolean
         Dim bytesTransferred As Integer = 0
 
         Dim usbSetupPacket0 As New UsbSetupPacket(&H40, &H89, 0, 0, 0)
-        isError = MyUsbDevice.ControlTransfer(usbSetupPacket0, Nothing, 0, bytesTransferred)
+        isSuccess = MyUsbDevice.ControlTransfer(usbSetupPacket0, Nothing, 0, bytesTransferred)
 
     End Sub
     Public Sub SlaveSelect_Disable()
 
-        Dim isError As Boolean
+        Dim isSuccess As Boolean
         Dim bytesTransferred As Integer = 0
 
         Dim usbSetupPacket0 As New UsbSetupPacket(&H40, &H8A, 0, 0, 0)
-        isError = MyUsbDevice.ControlTransfer(usbSetupPacket0, Nothing, 0, bytesTransferred)
+        isSuccess = MyUsbDevice.ControlTransfer(usbSetupPacket0, Nothing, 0, bytesTransferred)
 
     End Sub
 #Region "PIC Read/ Write Buffer Functions"
