@@ -330,12 +330,12 @@ Public Class SPI_API
         Return BytesWritten
     End Function
 
-    Public Function USB_Setup_Read(ByVal CMD As Byte, ByVal WriteBuffer() As Byte, Optional ByVal Param1 As Short = 0, Optional ByVal Param2 As Short = 0) As Integer
+    Public Function USB_Setup_Read(ByVal CMD As Byte, ByVal ReadBuffer() As Byte, Optional ByVal Param1 As Short = 0, Optional ByVal Param2 As Short = 0) As Integer
         Dim IsRead As Boolean
         Dim BytesRead As Integer
-        Dim usbSetupPacket As New UsbSetupPacket(&HC0, CMD, Param1, Param2, CShort(WriteBuffer.Length))
+        Dim usbSetupPacket As New UsbSetupPacket(&HC0, CMD, Param1, Param2, CShort(ReadBuffer.Length))
         BytesRead = 0
-        IsRead = MyUsbDevice.ControlTransfer(usbSetupPacket, WriteBuffer, WriteBuffer.Length, BytesRead)
+        IsRead = MyUsbDevice.ControlTransfer(usbSetupPacket, ReadBuffer, ReadBuffer.Length, BytesRead)
         Return BytesRead
     End Function
 #End Region
