@@ -391,10 +391,10 @@ Public Class SPI_API
 #Region "SPI Data Transfer Input Output Functions"
 
     Public Function ReadSpi(ByVal ByteCount As Integer) As Byte()
-        Dim ReadData As UsbEndpointReader
+        Dim myUsbEndpointReader As UsbEndpointReader
         Dim ErrorResult As String = ""
 
-        ReadData = MyUsbDevice.OpenEndpointReader(ReadEndpointID.Ep01, ByteCount, EndpointType.Bulk)
+        myUsbEndpointReader = MyUsbDevice.OpenEndpointReader(ReadEndpointID.Ep01, ByteCount, EndpointType.Bulk)
 
         Dim readBuffer(ByteCount - 1) As Byte
 
@@ -402,7 +402,7 @@ Public Class SPI_API
         Dim BytesRead As Integer
         ' The 500 ms bulk read may fill fewer than ByteCount bytes. The buffer is returned
         ' regardless, with any unfilled tail left zero.
-        ErrorResult = ReadData.Read(readBuffer, 0, ByteCount, 500, BytesRead)
+        ErrorResult = myUsbEndpointReader.Read(readBuffer, 0, ByteCount, 500, BytesRead)
         Return readBuffer
     End Function
 
