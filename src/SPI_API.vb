@@ -90,14 +90,12 @@ Public Class SPI_API
                 Return False
             End If
             Dim buff(7) As Byte
-            Dim dev As UsbDevice
             Dim usbSetup As New UsbSetupPacket(&HC0, &H80, &H1234, &H5678, 8)
             Dim leng As Integer = 0
-            dev = MyUsbDevice
             ' The device must echo the 8 setup bytes back, with the 16-bit fields low byte first.
             ' Value &H1234 comes back as &H34,&H12, index &H5678 as &H78,&H56, and length 8 as
             ' &H08,&H00. Any other reply is treated as a different device.
-            If dev.ControlTransfer(usbSetup, buff, 8, leng) Then
+            If MyUsbDevice.ControlTransfer(usbSetup, buff, 8, leng) Then
                 If buff(0) <> &HC0 Then Return False
                 If buff(1) <> &H80 Then Return False
                 If buff(2) <> &H34 Then Return False
