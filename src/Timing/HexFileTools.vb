@@ -15,7 +15,7 @@ Module HexFileTools
         Public Address As UInt32
         Public RecordType As Byte
         Public Data() As Byte
-        Public Marker As UInt16
+        Public Checksum As UInt16
     End Structure
 
     Public BinaryData() As Byte
@@ -71,7 +71,7 @@ Module HexFileTools
             record.ByteCount = ParseHexValue(Mid(line, 2, 2))
             record.Address = linearBase + segmentBase + ParseHexValue(Mid(line, 4, 4))
             record.RecordType = ParseHexValue(Mid(line, 8, 2))
-            record.Marker = ParseHexValue(Mid(line, (record.ByteCount * 2) + 10))
+            record.Checksum = ParseHexValue(Mid(line, (record.ByteCount * 2) + 10))
             record.Data = HexStringToBytes(Mid(line, 10, record.ByteCount * 2))
 
             If record.RecordType = 0 Then
