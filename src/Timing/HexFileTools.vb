@@ -324,13 +324,9 @@ Module HexFileTools
 
         Dim buffer() As Byte
 
-        Dim address As String
-
-        address = url
-
         ReDim buffer(122)
         Dim request As HttpWebRequest
-        request = DirectCast(WebRequest.Create(address), HttpWebRequest)
+        request = DirectCast(WebRequest.Create(url), HttpWebRequest)
         request.Credentials = New NetworkCredential("USERNAME", "PASSWORD")
 
         Using response As WebResponse = request.GetResponse()
