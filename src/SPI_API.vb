@@ -90,14 +90,12 @@ Public Class SPI_API
                 Return False
             End If
             Dim buff(7) As Byte
-            Dim dev As UsbDevice
             Dim usbSetup As New UsbSetupPacket(&HC0, &H80, &H1234, &H5678, 8)
             Dim leng As Integer = 0
-            dev = MyUsbDevice
             ' The device must echo the 8 setup bytes back, with the 16-bit fields low byte first.
             ' Value &H1234 comes back as &H34,&H12, index &H5678 as &H78,&H56, and length 8 as
             ' &H08,&H00. Any other reply is treated as a different device.
-            If dev.ControlTransfer(usbSetup, buff, 8, leng) Then
+            If MyUsbDevice.ControlTransfer(usbSetup, buff, 8, leng) Then
                 If buff(0) <> &HC0 Then Return False
                 If buff(1) <> &H80 Then Return False
                 If buff(2) <> &H34 Then Return False
@@ -220,9 +218,9 @@ Public Class SPI_API
         ' (&H81) Or MODE_1 (&H4) Or LSB_FIRST (&H20) gives &HA5. An unspecified mode or order adds
         ' no bits.
         Dim sends As Short = clock Or If(mode = SPI_MODE.SPI_UNSPECIFIED, 0, mode) Or If(order = SPI_ORDER.SPI_UNSPECIFIED, 0, order)
-        Dim usbSetupPacketReadConfig As New UsbSetupPacket(&H40, &H8F, sends, 0S, 0S)
+        Dim usbSetupPacketWriteConfig As New UsbSetupPacket(&H40, &H8F, sends, 0S, 0S)
 
-        If MyUsbDevice.ControlTransfer(usbSetupPacketReadConfig, Nothing, 0, Length) Then
+        If MyUsbDevice.ControlTransfer(usbSetupPacketWriteConfig, Nothing, 0, Length) Then
             ' Successfully sent USB command
 
             ' Set the Frequency divisor
@@ -296,20 +294,20 @@ Public Class SPI_API
 
     Public Sub SlaveSelect_Enable()
 
-        Dim isError As Boolean
+        Dim isSuccess As Boolean
         Dim bytesTransferred As Integer = 0
 
         Dim usbSetupPacket0 As New UsbSetupPacket(&H40, &H89, 0, 0, 0)
-        isError = MyUsbDevice.ControlTransfer(usbSetupPacket0, Nothing, 0, bytesTransferred)
+        isSuccess = MyUsbDevice.ControlTransfer(usbSetupPacket0, Nothing, 0, bytesTransferred)
 
     End Sub
     Public Sub SlaveSelect_Disable()
 
-        Dim isError As Boolean
+        Dim isSuccess As Boolean
         Dim bytesTransferred As Integer = 0
 
         Dim usbSetupPacket0 As New UsbSetupPacket(&H40, &H8A, 0, 0, 0)
-        isError = MyUsbDevice.ControlTransfer(usbSetupPacket0, Nothing, 0, bytesTransferred)
+        isSuccess = MyUsbDevice.ControlTransfer(usbSetupPacket0, Nothing, 0, bytesTransferred)
 
     End Sub
 #Region "PIC Read/ Write Buffer Functions"
@@ -330,12 +328,12 @@ Public Class SPI_API
         Return BytesWritten
     End Function
 
-    Public Function USB_Setup_Read(ByVal CMD As Byte, ByVal WriteBuffer() As Byte, Optional ByVal Param1 As Short = 0, Optional ByVal Param2 As Short = 0) As Integer
+    Public Function USB_Setup_Read(ByVal CMD As Byte, ByVal ReadBuffer() As Byte, Optional ByVal Param1 As Short = 0, Optional ByVal Param2 As Short = 0) As Integer
         Dim IsRead As Boolean
         Dim BytesRead As Integer
-        Dim usbSetupPacket As New UsbSetupPacket(&HC0, CMD, Param1, Param2, CShort(WriteBuffer.Length))
+        Dim usbSetupPacket As New UsbSetupPacket(&HC0, CMD, Param1, Param2, CShort(ReadBuffer.Length))
         BytesRead = 0
-        IsRead = MyUsbDevice.ControlTransfer(usbSetupPacket, WriteBuffer, WriteBuffer.Length, BytesRead)
+        IsRead = MyUsbDevice.ControlTransfer(usbSetupPacket, ReadBuffer, ReadBuffer.Length, BytesRead)
         Return BytesRead
     End Function
 #End Region
@@ -391,10 +389,10 @@ Public Class SPI_API
 #Region "SPI Data Transfer Input Output Functions"
 
     Public Function ReadSpi(ByVal ByteCount As Integer) As Byte()
-        Dim ReadData As UsbEndpointReader
+        Dim myUsbEndpointReader As UsbEndpointReader
         Dim ErrorResult As String = ""
 
-        ReadData = MyUsbDevice.OpenEndpointReader(ReadEndpointID.Ep01, ByteCount, EndpointType.Bulk)
+        myUsbEndpointReader = MyUsbDevice.OpenEndpointReader(ReadEndpointID.Ep01, ByteCount, EndpointType.Bulk)
 
         Dim readBuffer(ByteCount - 1) As Byte
 
@@ -402,7 +400,7 @@ Public Class SPI_API
         Dim BytesRead As Integer
         ' The 500 ms bulk read may fill fewer than ByteCount bytes. The buffer is returned
         ' regardless, with any unfilled tail left zero.
-        ErrorResult = ReadData.Read(readBuffer, 0, ByteCount, 500, BytesRead)
+        ErrorResult = myUsbEndpointReader.Read(readBuffer, 0, ByteCount, 500, BytesRead)
         Return readBuffer
     End Function
 
