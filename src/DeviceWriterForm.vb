@@ -65,15 +65,15 @@ Public Class DeviceWriterForm
 
         AppGlobals.GetFileApi().readfilebin(filepath(cursl), mbbuffer)
 
-        AppGlobals.StatusCode = 0
-        AppGlobals.LastMessage = CStr(ListBox1.SelectedItem)
+        AppGlobals.TemplateIndex = 0
+        AppGlobals.SelectedTemplate = CStr(ListBox1.SelectedItem)
         ' Byte 83 of the first 101-byte record is the power code. Codes 0 to 4 give a last key
         ' index of 23, 24, 25, 29 or 31, so 24 to 32 keys are mapped.
-        If (mbbuffer(AppGlobals.StatusCode * 101 + 83) = 0) Then kmd = 23
-        If (mbbuffer(AppGlobals.StatusCode * 101 + 83) = 1) Then kmd = 24
-        If (mbbuffer(AppGlobals.StatusCode * 101 + 83) = 2) Then kmd = 25
-        If (mbbuffer(AppGlobals.StatusCode * 101 + 83) = 3) Then kmd = 29
-        If (mbbuffer(AppGlobals.StatusCode * 101 + 83) = 4) Then kmd = 31
+        If (mbbuffer(AppGlobals.TemplateIndex * 101 + 83) = 0) Then kmd = 23
+        If (mbbuffer(AppGlobals.TemplateIndex * 101 + 83) = 1) Then kmd = 24
+        If (mbbuffer(AppGlobals.TemplateIndex * 101 + 83) = 2) Then kmd = 25
+        If (mbbuffer(AppGlobals.TemplateIndex * 101 + 83) = 3) Then kmd = 29
+        If (mbbuffer(AppGlobals.TemplateIndex * 101 + 83) = 4) Then kmd = 31
         ' The reversal flag in byte 84 is matched against 1 for last key indexes 23 and 25, and
         ' against 2 for the others.
         If kmd = 23 Or kmd = 25 Then c = 1 Else c = 2
@@ -81,7 +81,7 @@ Public Class DeviceWriterForm
         For k = 0 To kmd
             ' When the flag matches, keys are stored in reverse order. For example, with kmd 23,
             ' key 0 goes to slot 23 and key 23 goes to slot 0.
-            If (mbbuffer(AppGlobals.StatusCode * 101 + 84) = c) Then
+            If (mbbuffer(AppGlobals.TemplateIndex * 101 + 84) = c) Then
                 j = kmd - k
             Else
                 j = k
@@ -89,76 +89,76 @@ Public Class DeviceWriterForm
 
             ' Byte 51 + k holds the function code of key k. Codes with no branch leave the slot at
             ' 0, because ReDim clears the table.
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 0 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 0 Then
                 sendmba(j) = &HE 'Button
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 6 Then 'same 0
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 6 Then 'same 0
                 sendmba(j) = &HE 'Button
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 20 Then  'tO
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 20 Then  'tO
                 sendmba(j) = &HE '14 'Button
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 21 Then 'exit
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 21 Then 'exit
                 sendmba(j) = &HE 'Button
             End If
 
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 1 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 1 Then
                 sendmba(j) = 4 '(linu)
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 2 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 2 Then
                 sendmba(j) = 6 '(rigth)
             End If
 
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 3 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 3 Then
                 sendmba(j) = 2 '(up)
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 4 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 4 Then
                 sendmba(j) = 1 '(dw)
             End If
 
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 7 Then 'ok keyb
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 7 Then 'ok keyb
                 ' Table sendkb records the slot of each keyboard function. Codes 15 to 19 are stored
                 ' out of sequence, and an entry stays 0 when no key has that code.
                 sendkb(0) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 8 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 8 Then
                 sendkb(1) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 9 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 9 Then
                 sendkb(2) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 10 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 10 Then
                 sendkb(3) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 11 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 11 Then
                 sendkb(4) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 12 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 12 Then
                 sendkb(5) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 13 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 13 Then
                 sendkb(6) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 14 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 14 Then
                 sendkb(7) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 15 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 15 Then
                 sendkb(11) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 16 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 16 Then
                 sendkb(8) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 17 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 17 Then
                 sendkb(10) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 18 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 18 Then
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 19 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 19 Then
                 sendkb(9) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 20 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 20 Then
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 21 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 21 Then
             End If
 
         Next
@@ -175,7 +175,7 @@ Public Class DeviceWriterForm
 
         ' When byte 85 (brake) is 1, the keyboard table is sent after the key table. Otherwise
         ' only the key table is sent.
-        If (mbbuffer(AppGlobals.StatusCode * 101 + 85) = 1) Then
+        If (mbbuffer(AppGlobals.TemplateIndex * 101 + 85) = 1) Then
             AppGlobals.SpiTransfer.USB_Setup_Write(&H95, sendmb, 0, 0)
             AppGlobals.SpiTransfer.USB_Setup_Write(&HA0, sendkb, 0, 0)
         Else
@@ -254,90 +254,90 @@ Public Class DeviceWriterForm
 
         AppGlobals.GetFileApi().readfilebin(filepath(cursl), mbbuffer)
 
-        AppGlobals.StatusCode = 0
-        AppGlobals.LastMessage = CStr(ListBox1.SelectedItem)
-        If (mbbuffer(AppGlobals.StatusCode * 101 + 83) = 0) Then kmd = 23
-        If (mbbuffer(AppGlobals.StatusCode * 101 + 83) = 1) Then kmd = 24
-        If (mbbuffer(AppGlobals.StatusCode * 101 + 83) = 2) Then kmd = 25
-        If (mbbuffer(AppGlobals.StatusCode * 101 + 83) = 3) Then kmd = 29
-        If (mbbuffer(AppGlobals.StatusCode * 101 + 83) = 4) Then kmd = 31
+        AppGlobals.TemplateIndex = 0
+        AppGlobals.SelectedTemplate = CStr(ListBox1.SelectedItem)
+        If (mbbuffer(AppGlobals.TemplateIndex * 101 + 83) = 0) Then kmd = 23
+        If (mbbuffer(AppGlobals.TemplateIndex * 101 + 83) = 1) Then kmd = 24
+        If (mbbuffer(AppGlobals.TemplateIndex * 101 + 83) = 2) Then kmd = 25
+        If (mbbuffer(AppGlobals.TemplateIndex * 101 + 83) = 3) Then kmd = 29
+        If (mbbuffer(AppGlobals.TemplateIndex * 101 + 83) = 4) Then kmd = 31
         If kmd = 23 Or kmd = 25 Then c = 1 Else c = 2
 
         For k = 0 To kmd
-            If (mbbuffer(AppGlobals.StatusCode * 101 + 84) = c) Then
+            If (mbbuffer(AppGlobals.TemplateIndex * 101 + 84) = c) Then
                 j = kmd - k
             Else
                 j = k
             End If
 
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 0 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 0 Then
                 sendmba(j) = &HE 'Button
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 6 Then 'same 0
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 6 Then 'same 0
                 sendmba(j) = &HE 'Button
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 20 Then  'tO
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 20 Then  'tO
                 sendmba(j) = &HE '14 'Button
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 21 Then 'exit
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 21 Then 'exit
                 sendmba(j) = &HE 'Button
             End If
 
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 1 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 1 Then
                 sendmba(j) = 4 '(linu)
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 2 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 2 Then
                 sendmba(j) = 6 '(rigth)
             End If
 
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 3 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 3 Then
                 sendmba(j) = 2 '(up)
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 4 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 4 Then
                 sendmba(j) = 1 '(dw)
             End If
 
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 7 Then 'ok keyb
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 7 Then 'ok keyb
                 sendkb(0) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 8 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 8 Then
                 sendkb(1) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 9 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 9 Then
                 sendkb(2) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 10 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 10 Then
                 sendkb(3) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 11 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 11 Then
                 sendkb(4) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 12 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 12 Then
                 sendkb(5) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 13 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 13 Then
                 sendkb(6) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 14 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 14 Then
                 sendkb(7) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 15 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 15 Then
                 sendkb(11) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 16 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 16 Then
                 sendkb(8) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 17 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 17 Then
                 sendkb(10) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 18 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 18 Then
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 19 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 19 Then
                 sendkb(9) = j
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 20 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 20 Then
             End If
-            If mbbuffer(AppGlobals.StatusCode * 101 + 51 + k) = 21 Then
+            If mbbuffer(AppGlobals.TemplateIndex * 101 + 51 + k) = 21 Then
             End If
 
         Next
@@ -349,7 +349,7 @@ Public Class DeviceWriterForm
 
         testtab = sendmba
 
-        If (mbbuffer(AppGlobals.StatusCode * 101 + 85) = 1) Then
+        If (mbbuffer(AppGlobals.TemplateIndex * 101 + 85) = 1) Then
             AppGlobals.SpiTransfer.USB_Setup_Write(&H95, sendmb, 0, 0)
             AppGlobals.SpiTransfer.USB_Setup_Write(&HA0, sendkb, 0, 0)
         Else

@@ -324,7 +324,7 @@ Public Class LogMessages
         TestKbGroupBox1Text = "Klawisze"
     End Sub
 
-    Public Shared Sub LoadLanguage3Strings()
+    Public Shared Sub LoadArabicStrings()
         Welcome = "مرحبًا بك في "
         WelcomeEnd = "!"
         OperatingSystem = "نظام التشغيل: "
@@ -424,7 +424,7 @@ Public Class LogMessages
         TestKbGroupBox1Text = "المفاتيح"
     End Sub
 
-    Public Shared Sub LoadLanguage4Strings()
+    Public Shared Sub LoadPortugueseStrings()
         Welcome = "Bem-vindo ao "
         WelcomeEnd = "!"
         OperatingSystem = "Sistema operacional: "

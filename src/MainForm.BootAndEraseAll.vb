@@ -123,7 +123,7 @@ Partial Public Class MainForm
 
 
     ' mazanie dat v miesto erase all
-    Private Sub ProgramFirmwareImage()
+    Private Sub EraseAll()
 
         Dim MB_page As Byte = 0
         Dim MB_page_byte As Byte = 0
@@ -240,7 +240,7 @@ Partial Public Class MainForm
     ''' Sends 15 and then 4 records of 18 bytes with request 177, in that order. Nothing is read
     ''' back.
     ''' </summary>
-    Private Sub SendUsbDescriptors()
+    Private Sub WriteBootEnd()
 
         Dim write_boot_start_1(224) As Byte
         Dim ep_in_byte_array(59) As Byte

@@ -85,8 +85,8 @@ Partial Public Class MainForm
     Private Sub InitializeDevice()
         ' The reply is four bytes, indices 0 to 3, and all four are logged.
         Dim recivedData As Byte() = New Byte(3) {}
-        ' The status registers are read before request &HB5 is sent.
-        ReadSpiStatusRegisters()
+        ' The SPI lines are toggled before request &HB5 is sent.
+        ToggleSpiLines()
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(&HB5, New Byte() {0, 0, 0, 0}, 0, 0)
 
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, recivedData, 0, 0)
@@ -119,7 +119,7 @@ Partial Public Class MainForm
             ' enabled, so their clicks can also run here, partway through the sequence.
             Application.DoEvents()
 
-            SendUsbDescriptors()
+            WriteBootEnd()
             Application.DoEvents()
 
             Write_BOOT()

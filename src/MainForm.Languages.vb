@@ -38,11 +38,11 @@ Partial Public Class MainForm
             ' strings load. The same order applies to code 5.
             PrintConsole(StringTable.GetString(23016))
             ConsoleBox.RightToLeft = Windows.Forms.RightToLeft.Yes
-            LogMessages.LoadLanguage3Strings()
+            LogMessages.LoadArabicStrings()
         End If
         If lang = 4 Then
             ConsoleBox.RightToLeft = Windows.Forms.RightToLeft.No
-            LogMessages.LoadLanguage4Strings()
+            LogMessages.LoadPortugueseStrings()
         End If
         If lang = 5 Then
             PrintConsole(StringTable.GetString(23160))

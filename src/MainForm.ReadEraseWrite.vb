@@ -281,7 +281,7 @@ Partial Public Class MainForm
             End If
 
             If ComboBox1.SelectedIndex = 5 Then
-                ProgramFirmwareImage()
+                EraseAll()
             End If
         Else
             PrintConsole(Messages.LogMessages.ConnectProgrammerFirst)
@@ -532,11 +532,11 @@ Partial Public Class MainForm
                     Thread.Sleep(250)
                 End If
             End If
-            ' In this family CheckBox1 runs ProgramFirmwareImage instead of an erase, and
+            ' In this family CheckBox1 runs EraseAll instead of an erase, and
             ' CheckBox2 and CheckBox4 only pause.
             If ComboBox1.SelectedIndex = 5 Then
                 If CheckBox1.Checked Then
-                    ProgramFirmwareImage()
+                    EraseAll()
                     Application.DoEvents()
                     Thread.Sleep(250)
                 End If

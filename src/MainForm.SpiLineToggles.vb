@@ -29,7 +29,7 @@ Partial Public Class MainForm
     ''' uses request code 180 and index 0 and differs only in value. The order and count of calls
     ''' are the sequence itself, so they should not be reordered, merged or looped differently.
     ''' </summary>
-    Private Sub ReadSpiStatusRegisters()
+    Private Sub ToggleSpiLines()
         Dim buffer(0) As Byte
         ' Eight pairs alternate value 64 then 66, sixteen requests in all. The two values differ
         ' only in the bit worth 2.

@@ -15,9 +15,9 @@ Module AppGlobals
     Public CurrentMode As ConnectionState = ConnectionState.worker_state_disconnected
 
     Public MainForm As garrilin.MainForm
-    Public StatusCode As Integer = 0
+    Public TemplateIndex As Integer = 0
 
-    Public LastMessage As String = ""
+    Public SelectedTemplate As String = ""
 
     Public IsDeviceBusy As Boolean = False
 
