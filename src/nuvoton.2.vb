@@ -1,7 +1,7 @@
 Partial Public Class nuvoton
     Inherits Form
 
-    Private Sub OnRegisterGroup1Click(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button7.Click
+    Private Sub OnRegisterGroup1Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         ' Dim data(9) allocates 10 bytes, indices 0-9. The label below shows only bytes 5-9.
         Dim data(9) As Byte
         Dim spiApi As SPI_API = Core.AppGlobals.SpiTransfer
@@ -15,7 +15,7 @@ Partial Public Class nuvoton
     End Sub
 
 
-    Private Sub OnRegisterGroup0Click(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button8.Click
+    Private Sub OnRegisterGroup0Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         Dim data(9) As Byte
         Dim spiApi As SPI_API = Core.AppGlobals.SpiTransfer
         spiApi.USB_Setup_Write(&HB1, {&H0, &H0, &H0, &H4, &H0, &H0}, 0, 0)
@@ -25,7 +25,7 @@ Partial Public Class nuvoton
 
     End Sub
 
-    Private Sub OnRegisterGroup2Click(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button6.Click
+    Private Sub OnRegisterGroup2Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         Dim data(9) As Byte
         Dim spiApi As SPI_API = Core.AppGlobals.SpiTransfer
         spiApi.USB_Setup_Write(&HB1, {&H0, &H2, &H0, &H4, &H0, &H0}, 0, 0)
@@ -34,7 +34,7 @@ Partial Public Class nuvoton
 
 
     End Sub
-    Private Sub OnRegisterGroup3Click(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button5.Click
+    Private Sub OnRegisterGroup3Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Dim data(9) As Byte
         Dim spiApi As SPI_API = Core.AppGlobals.SpiTransfer
         spiApi.USB_Setup_Write(&HB1, {&H0, &H3, &H10, &H0, &H0, &H0}, 0, 0)
@@ -43,7 +43,7 @@ Partial Public Class nuvoton
 
 
     End Sub
-    Private Sub OnRegisterGroup13Click(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button9.Click
+    Private Sub OnRegisterGroup13Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         Dim data(9) As Byte
         Dim spiApi As SPI_API = Core.AppGlobals.SpiTransfer
         ' Shows bytes 0-4 of a 10-byte read, unlike groups 0-3, which show bytes 5-9.
@@ -53,7 +53,7 @@ Partial Public Class nuvoton
 
 
     End Sub
-    Private Sub OnRegisterGroup9Click(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button10.Click
+    Private Sub OnRegisterGroup9Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         ' Only a 5-byte buffer is used here, and all 5 bytes are shown.
         Dim data(4) As Byte
         Dim spiApi As SPI_API = Core.AppGlobals.SpiTransfer
@@ -63,7 +63,7 @@ Partial Public Class nuvoton
 
 
     End Sub
-    Private Sub OnRegisterGroup11Click(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button19.Click
+    Private Sub OnRegisterGroup11Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button19.Click
         ' Shows the first five bytes of the same group-11 query that Button4 sends.
         Dim data(4) As Byte
         Dim spiApi As SPI_API = Core.AppGlobals.SpiTransfer
@@ -77,7 +77,7 @@ Partial Public Class nuvoton
     ''' Sends the same query as Button19 and writes to the same Label4. This one reads 10 bytes and
     ''' shows bytes 5-9, so the label holds whichever button was pressed last.
     ''' </summary>
-    Private Sub OnRegisterGroup11AltClick(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button4.Click
+    Private Sub OnRegisterGroup11AltClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Dim data(9) As Byte
         Dim spiApi As SPI_API = Core.AppGlobals.SpiTransfer
         spiApi.USB_Setup_Write(&HB1, {&H0, &HB, &HF0, &H7, &H1, &H0}, 0, 0)
@@ -91,7 +91,7 @@ Partial Public Class nuvoton
     ''' argument alternates 64 and 66 eight times, then ends 0, 2, 0; keep that sequence and its
     ''' order intact.
     ''' </summary>
-    Private Sub StressReadFlags(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button11.Click, Button15.Click, Button30.Click
+    Private Sub StressReadFlags(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click, Button15.Click, Button30.Click
         Dim data(0) As Byte
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB4, data, 64, 0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB4, data, 66, 0)
@@ -114,7 +114,7 @@ Partial Public Class nuvoton
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB4, data, 0, 0)
 
     End Sub
-    Private Sub OnRegisterGroup7Click(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button12.Click, Button37.Click
+    Private Sub OnRegisterGroup7Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click, Button37.Click
         ' This group uses request &HB5 with a 4-byte payload and reads back 4 bytes, not the &HB1
         ' six-byte form.
         Dim data(3) As Byte

@@ -42,11 +42,11 @@ Partial Public Class nuvoton
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(179, {&HFF}, 0, 0)
     End Sub
 
-    Private Sub OnStartRequested(e As Object, o As EventArgs) Handles Button38.Click
+    Private Sub OnStartRequested(sender As Object, e As EventArgs) Handles Button38.Click
         RunSpiSequence()
     End Sub
 
-    Private Sub OnClearConsoleRequested(e As Object, o As EventArgs) Handles Button14.Click
+    Private Sub OnClearConsoleRequested(sender As Object, e As EventArgs) Handles Button14.Click
         ConsoleBox.Items.Clear()
     End Sub
 

@@ -53,21 +53,21 @@ Partial Public Class nuvoton
         Label3.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
     End Sub
 
-    Private Sub ReadStatusCommand11(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button20.Click
+    Private Sub ReadStatusCommand11(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button20.Click
         Dim k(9) As Byte
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, {11, 0, 8, 1, 0}, 0, 0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, k, 0, 0)
         Label20.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
     End Sub
 
-    Private Sub ReadStatusCommand09Ext(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button21.Click
+    Private Sub ReadStatusCommand09Ext(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button21.Click
         Dim k(9) As Byte
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, {9, &HEB, 7, 0, 0}, 0, 0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, k, 0, 0)
         Label21.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
     End Sub
 
-    Private Sub ReadStatusCommand02(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button22.Click
+    Private Sub ReadStatusCommand02(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button22.Click
         Dim k(9) As Byte
         ' Command lengths vary from five to seven bytes across handlers, so copy each array
         ' exactly rather than padding or trimming it to a common size.
@@ -76,35 +76,35 @@ Partial Public Class nuvoton
         Label22.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
     End Sub
 
-    Private Sub ReadStatusCommand13A(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button24.Click
+    Private Sub ReadStatusCommand13A(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button24.Click
         Dim k(9) As Byte
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, {13, &H77, 0, 1, 0}, 0, 0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, k, 0, 0)
         Label24.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
     End Sub
 
-    Private Sub ReadStatusCommand09B(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button23.Click
+    Private Sub ReadStatusCommand09B(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button23.Click
         Dim k(9) As Byte
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, {9, &H6B, 0, 0, 0}, 0, 0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, k, 0, 0)
         Label23.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
     End Sub
 
-    Private Sub ReadStatusCommand13B(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button25.Click
+    Private Sub ReadStatusCommand13B(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button25.Click
         Dim k(9) As Byte
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, {13, &HB1, 0, 1, 0}, 0, 0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, k, 0, 0)
         Label25.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
     End Sub
 
-    Private Sub ReadStatusCommand13C(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button27.Click
+    Private Sub ReadStatusCommand13C(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button27.Click
         Dim k(9) As Byte
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, {13, &HFF, 0, 0, 2}, 0, 0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, k, 0, 0)
         Label27.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
     End Sub
 
-    Private Sub ReadStatusCommand13D(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Button26.Click
+    Private Sub ReadStatusCommand13D(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button26.Click
         Dim k(9) As Byte
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, {13, 0, 0, 0, 0}, 0, 0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, k, 0, 0)
