@@ -83,7 +83,7 @@ Partial Public Class nuvoton
     ''' argument alternates 64 and 66 eight times, then ends 0, 2, 0; keep that sequence and its
     ''' order intact.
     ''' </summary>
-    Private Sub StressReadFlags(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click, Button15.Click, Button30.Click
+    Private Sub ToggleSpiLines(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click, Button15.Click, Button30.Click
         Dim data(0) As Byte
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB4, data, 64, 0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(&HB4, data, 66, 0)

@@ -5,22 +5,22 @@ Partial Public Class nuvoton
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Two register-write passes, each preceded by a status poll; the writes are sent in this fixed
+    ''' Two register-write passes, each preceded by ToggleSpiLines; the writes are sent in this fixed
     ''' order.
     ''' </summary>
     Private Sub RunSpiSequence()
-        Dim gg As Byte()
+        Dim reply As Byte()
         Dim dg As Byte()
-        ' ReDim gg(3) gives four elements, indices 0 to 3, one for each byte printed after the
+        ' ReDim reply(3) gives four elements, indices 0 to 3, one for each byte printed after the
         ' read.
-        ReDim gg(3)
+        ReDim reply(3)
         ReDim dg(9)
 
-        StressReadFlags(Nothing, Nothing)
+        ToggleSpiLines(Nothing, Nothing)
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(181, {0, 0, 0, 0}, 0, 0)
-        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, gg, 0, 0)
+        Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, reply, 0, 0)
         ' Hex drops leading zeros, so a byte of &H05 prints as "5".
-        PrintConsole(Hex(gg(0)) & " " & Hex(gg(1)) & " " & Hex(gg(2)) & " " & Hex(gg(3)))
+        PrintConsole(Hex(reply(0)) & " " & Hex(reply(1)) & " " & Hex(reply(2)) & " " & Hex(reply(3)))
 
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(179, {&HFF}, 0, 0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(181, {&H55, &H55, &H55, &H55}, 0, 0)
@@ -32,7 +32,7 @@ Partial Public Class nuvoton
 
         ' This pass also clears 181 before writing &HFF to 179, and it ends with &HFF instead of
         ' &H15 then &H9.
-        StressReadFlags(Nothing, Nothing)
+        ToggleSpiLines(Nothing, Nothing)
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(181, {&H0, &H0, &H0, &H0}, 0, 0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(179, {&HFF}, 0, 0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(181, {&H55, &H55, &H55, &H55}, 0, 0)
