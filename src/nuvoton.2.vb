@@ -80,8 +80,7 @@ Partial Public Class nuvoton
     End Sub
     ''' <summary>
     ''' Reads request &amp;HB4 with a one-byte buffer and discards what comes back. The third
-    ''' argument alternates 64 and 66 eight times, then ends 0, 2, 0; keep that sequence and its
-    ''' order intact.
+    ''' argument alternates 64 and 66 eight times, then ends 0, 2, 0.
     ''' </summary>
     Private Sub ToggleSpiLines(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click, Button15.Click, Button30.Click
         Dim data(0) As Byte

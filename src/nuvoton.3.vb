@@ -91,7 +91,7 @@ Partial Public Class nuvoton
     End Sub
 
     ''' <summary>
-    ''' Same two-frame layout as WriteTestPattern's boot table counterpart, but with an 18-byte
+    ''' Same two-frame layout as WriteBootTable, but with an 18-byte
     ''' fixed lead, and no reply is read.
     ''' </summary>
     Private Sub WriteTestPattern() Handles Button28.Click

@@ -40,7 +40,7 @@ Partial Public Class nuvoton
     Private Sub ReadStatusCommand09(sender As Object, e As EventArgs) Handles Button2.Click
         Dim k(9) As Byte
         ' This command is six bytes long and passes 1 as the third write argument, unlike the
-        ' other handlers. Keep both as they are when editing.
+        ' other handlers.
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, {0, 9, 1, 0, 0, 0}, 1, 0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, k, 0, 0)
         Label2.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
@@ -69,8 +69,7 @@ Partial Public Class nuvoton
 
     Private Sub ReadStatusCommand02(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button22.Click
         Dim k(9) As Byte
-        ' Command lengths vary from five to seven bytes across handlers, so copy each array
-        ' exactly rather than padding or trimming it to a common size.
+        ' Command lengths vary from five to seven bytes across handlers.
         Core.AppGlobals.SpiTransfer.USB_Setup_Write(177, {2, 0, 9, 1, 0, 0, 0}, 0, 0)
         Core.AppGlobals.SpiTransfer.USB_Setup_Read(178, k, 0, 0)
         Label22.Text = Hex(k(5)) + " " + Hex(k(6)) + " " + Hex(k(7)) + " " + Hex(k(8)) + " " + Hex(k(9))
