@@ -32,7 +32,7 @@ Public Class Registers
     End Sub
 
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
-        Dim ColCounter As Byte = 0
+        Dim RowCounter As Byte = 0
         Dim DataIndex As Byte = 0
         Dim BufIn() As Byte = {0}
         Dim BufOut(1) As Byte
@@ -49,10 +49,10 @@ Public Class Registers
             'read Data
             Core.AppGlobals.SpiTransfer.USB_Setup_Read(161, BufIn, 48, 0)
 
-            ' ColCounter is the grid row and advances at every multiple of 16 after 0, so idx 37
+            ' RowCounter is the grid row and advances at every multiple of 16 after 0, so idx 37
             ' goes to row 2, column 37 - 32 = 5.
-            If (idx \ 16) > 0 And idx Mod 16 = 0 Then ColCounter += 1
-            DataIndex = idx - ColCounter * 16
+            If (idx \ 16) > 0 And idx Mod 16 = 0 Then RowCounter += 1
+            DataIndex = idx - RowCounter * 16
 
             str = Convert.ToString(Hex(BufIn(0)))
 
@@ -62,7 +62,7 @@ Public Class Registers
                 str = "0" & str
             End If
 
-            DataGridView1.Rows(ColCounter).Cells(DataIndex).Value = str
+            DataGridView1.Rows(RowCounter).Cells(DataIndex).Value = str
         Next
     End Sub
 
