@@ -54,7 +54,7 @@ Public Class Registers
             If (idx \ 16) > 0 And idx Mod 16 = 0 Then RowCounter += 1
             DataIndex = idx - RowCounter * 16
 
-            str = Convert.ToString(Hex(BufIn(0)))
+            str = Hex(BufIn(0))
 
             ' Hex gives no leading zero, so values below 16 are padded to two digits, for example
             ' 10 becomes "0A".
