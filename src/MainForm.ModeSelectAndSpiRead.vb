@@ -12,7 +12,7 @@ Partial Public Class MainForm
     ''' Handles a mode change. Every branch sends or checks over USB first, then enables only the
     ''' controls valid for that mode. Each index has its own If, and at most one of them matches.
     ''' </summary>
-    Private Sub ApplyModeSelection(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox1.SelectedIndexChanged
+    Private Sub ApplyModeSelection(ByVal sender As Object, ByVal e As EventArgs) Handles ComboBox1.SelectedIndexChanged
         Dim array1(7) As Byte
 
         If usbconnect = True Then

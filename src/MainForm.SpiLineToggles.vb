@@ -27,7 +27,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' Sends a fixed series of vendor control requests to toggle the programmer's SPI lines. Each
     ''' uses request code 180 and index 0 and differs only in value. The order and count of calls
-    ''' are the sequence itself, so they should not be reordered, merged or looped differently.
+    ''' are the sequence itself.
     ''' </summary>
     Private Sub ToggleSpiLines()
         Dim buffer(0) As Byte
